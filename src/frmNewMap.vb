@@ -1,0 +1,60 @@
+Public Class frmNewMap
+    Inherits System.Windows.Forms.Form
+
+    Dim ptrFMP As FMPLib01.FlexMapData
+
+
+    Public Sub ShowForm(ByRef fmp As FMPLib01.FlexMapData)
+        ptrFMP = fmp
+        Me.ShowDialog()
+    End Sub
+
+    Private Sub btnCreateBaseFeature_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreateBaseFeature.Click
+        Dim objProps As New Properties
+
+        objProps.ShowForm(ptrFMP)
+        ptrFMP.Features.Add(objProps.newFeat)
+        objProps.Dispose()
+
+        ' The preview shows the first feature in the list, which is the newly added one only if
+        ' the list was empty.
+        Dim tempObject As FMPLib01.Feature = ptrFMP.Features(0)
+
+        picTexture.Image = tempObject.texture
+
+        btnOK.Enabled = True
+    End Sub
+
+    Private mvarCancelAction As Boolean = False
+    Public ReadOnly Property CancelAction() As Boolean
+        Get
+            CancelAction = mvarCancelAction
+        End Get
+    End Property
+
+    Dim activeFeature As FMPLib01.Feature
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        mvarCancelAction = True
+        ' Hiding ends ShowDialog without disposing the form, so the caller can still read
+        ' CancelAction.
+        Me.Hide()
+    End Sub
+
+    Private Sub PopulateProperties()
+        ' Non-numeric text or a value beyond 32767 throws here, before the name is set and before
+        ' the dialog hides.
+        ptrFMP.Height = CType(txtHeight.Text, Short)
+        ptrFMP.Width = CType(txtWidth.Text, Short)
+        ptrFMP.MapName = txtName.Text
+        ptrFMP.MapDescription = txtDescription.Text
+
+        ptrFMP.BuildBaseTerrain()
+
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        PopulateProperties()
+        Me.Hide()
+    End Sub
+End Class
