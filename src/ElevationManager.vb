@@ -38,7 +38,7 @@ Class ElevationManager
         End If
 
         ' Add the new elevations.
-        For i = currentNumberElevations To numberOfElevations
+        For i = currentNumberElevations To numberOfElevations - 1
             e = New Elevation
             ' New ranks continue from the count of existing levels. With 3 levels, the first added
             ' one gets rank 3 and the name "Level 3".

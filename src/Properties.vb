@@ -195,9 +195,9 @@ Public Class Properties
         Else
             If PopulateFeature(editFeature) = False Then Exit Sub
         End If
-        ' The form is hidden rather than closed, which ends ShowDialog while newFeat and the
-        ' edited feature can still be read.
-        Hide()
+        ' Closing a modal form ends ShowDialog without disposing it, so newFeat and the edited
+        ' feature can still be read. Hiding it would leave the calling forms disabled under Mono.
+        Close()
     End Sub
 
 #Region "Get New Feature"

@@ -28,6 +28,7 @@ Public Class frmBuilder
     Private pathComplete As Boolean = True
     Private lastPoint As Point
     Private distanceModePointSet As Boolean = False
+    Private roadPoint As Point?
 
     'Zoom
     Private ZoomFactor As Single = 1
@@ -130,6 +131,7 @@ Public Class frmBuilder
         End Get
         Set(ByVal Value As DrawingMode)
             m_drawMode = Value
+            roadPoint = Nothing
             ' Every drawing-type button is released first and exactly one is pushed again below,
             ' so the group behaves like a set of radio buttons.
             tlbMain.Buttons(12).Pushed = False
@@ -380,6 +382,49 @@ Public Class frmBuilder
         fmvMap.FMPData.Labels.Add(itmLabel)
         fmvMap.RedrawMap()
         ListLabels()
+    End Sub
+
+    ''' <summary>
+    ''' A left click in Draw mode adds to the map what the drawing mode names.
+    ''' </summary>
+    Private Sub PathActions(ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
+        Select Case ActiveDrawingMode
+            Case DrawingMode.DrawFeature
+                If pathComplete Then
+                    BeginNewPath(e)
+                Else
+                    ContinuePath(e)
+                End If
+            Case DrawingMode.DrawTemporaryBridge
+                AddBridge(FlexMapData.BridgeType.TempBridge, e)
+            Case DrawingMode.DrawSmallBridge
+                AddBridge(FlexMapData.BridgeType.SmallBridge, e)
+            Case DrawingMode.DrawBridge
+                AddBridge(FlexMapData.BridgeType.Bridge, e)
+            Case DrawingMode.DrawHeavyBridge
+                AddBridge(FlexMapData.BridgeType.HeavyBridge, e)
+            Case DrawingMode.DrawLabel
+                AddLabel(e)
+            Case DrawingMode.DrawRoad, DrawingMode.DrawMajorRoad
+                AddRoad(e)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' The first click marks where the road starts; each later click lays a segment to it from the
+    ''' click before. Choosing a drawing type again starts a new road.
+    ''' </summary>
+    Private Sub AddRoad(ByVal e As System.Windows.Forms.MouseEventArgs)
+        If roadPoint.HasValue Then
+            Dim newRoad As New Road
+            newRoad.StartPoint = roadPoint.Value
+            newRoad.EndPoint = e.Location
+            newRoad.MajorRoad = (ActiveDrawingMode = DrawingMode.DrawMajorRoad)
+            fmvMap.FMPData.Roads.Add(newRoad)
+            fmvMap.RedrawMap()
+        End If
+        roadPoint = e.Location
     End Sub
 
     Private Sub SelectPath(ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -807,6 +852,31 @@ Public Class frmBuilder
         End If
 
     End Sub
+    Private Sub picFullMap_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If ActiveMode = PointerMode.EditVertex Then
+            fmvMap.TestSelectVertex(MapMouseArgs(e), picFullMap, ZoomFactor)
+        Else
+            fmvMap.picDisplay_MouseDown(sender, MapMouseArgs(e))
+        End If
+    End Sub
+
+    Private Sub picFullMap_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If ActiveMode = PointerMode.EditVertex Then
+            If fmvMap.VertexSelected Then fmvMap.DropVertex(MapMouseArgs(e))
+        Else
+            ' The viewer raises DisplayClick, which fmvMap_DisplayClick handles.
+            fmvMap.picDisplay_MouseUp(sender, MapMouseArgs(e))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The picture shows the map scaled by ZoomFactor, so its coordinates are divided by it to give map
+    ''' coordinates, e.g. (150, 60) at zoom 1.5 is the map point (100, 40).
+    ''' </summary>
+    Private Function MapMouseArgs(ByVal e As System.Windows.Forms.MouseEventArgs) As System.Windows.Forms.MouseEventArgs
+        Return New MouseEventArgs(e.Button, e.Clicks, CInt(e.X / ZoomFactor), CInt(e.Y / ZoomFactor), e.Delta)
+    End Function
+
     Private Sub PopulateDatabar(ByVal mousePoint As Point)
         Me.lblDataBar.Text = mousePoint.X & " , " & mousePoint.Y
     End Sub
@@ -1038,7 +1108,7 @@ Public Class frmBuilder
                 fmvMap.DeleteSelectedRoad()
             Case DrawingMode.DrawMajorRoad
                 fmvMap.DeleteSelectedRoad()
-            Case DrawingMode.DrawTemporaryBridge
+            Case DrawingMode.DrawTemporaryBridge, DrawingMode.DrawSmallBridge, DrawingMode.DrawBridge, DrawingMode.DrawHeavyBridge
                 fmvMap.DeleteSelectedBridge()
         End Select
 

@@ -292,12 +292,12 @@ Public Class frmMovementCharts
                     Case DialogResult.Yes
 
                         ptrFMP.ResetDefaults()
-                        Me.Hide()
+                        Me.Close()
 
                     Case DialogResult.No
 
                         ' No closes the dialog without resetting or applying edits.
-                        Me.Hide()
+                        Me.Close()
                     ' Cancel leaves the dialog open.
                     Case Else
                         ' Who knows, there's only 3 choices.
@@ -310,7 +310,7 @@ Public Class frmMovementCharts
 
                 'We are going to save the current movement chart.
                 ApplyChartValues()
-                Me.Hide()
+                Me.Close()
 
             Else
                 ' The dialog stays open so the red entries can be corrected.
@@ -332,7 +332,7 @@ Public Class frmMovementCharts
     ''' ---------------------------------------------------------------------------------------
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
         ' Nothing is written to the map.
-        Me.Hide()
+        Me.Close()
     End Sub
 
 

@@ -36,9 +36,9 @@ Public Class frmNewMap
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         mvarCancelAction = True
-        ' Hiding ends ShowDialog without disposing the form, so the caller can still read
+        ' Closing a modal form ends ShowDialog without disposing it, so the caller can still read
         ' CancelAction.
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub PopulateProperties()
@@ -55,6 +55,6 @@ Public Class frmNewMap
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         PopulateProperties()
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class

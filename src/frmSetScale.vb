@@ -55,7 +55,7 @@ Public Class frmSetScale
         ' caller set them.
         m_PixelCount = numPixelCount.Value
         m_MilesPerPixelCount = numMilesPerPixelCount.Value
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Property PixelCount() As Integer
@@ -84,7 +84,7 @@ Public Class frmSetScale
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_Cancelled = True
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub numPixelCount_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles numPixelCount.ValueChanged

@@ -70,14 +70,14 @@ Public Class frmStringEntry
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' Reset so a reshown dialog confirmed with OK is not reported as cancelled.
         m_CancelPressed = False
-        ' Hiding keeps the text and colours readable; StringEntered returns the text even after
-        ' Cancel.
-        Me.Hide()
+        ' Closing a modal form keeps the text and colours readable; StringEntered returns the text
+        ' even after Cancel.
+        Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         m_CancelPressed = True
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub lblLabelForeColor_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblLabelForeColor.LinkClicked

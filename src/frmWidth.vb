@@ -14,7 +14,7 @@ Public Class frmWidth
     End Property
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
 End Class
