@@ -147,7 +147,8 @@ Public Class FlexMapData
             If feat.isCoveringTerrain AndAlso Not showCovering Then Continue For
             Dim fill As Brush = Nothing
             If topographic Then
-                Dim level As Integer = ElevationOf(feat)
+                ' Height 0 is dark grey and 255 white.
+                Dim level As Integer = 64 + ElevationOf(feat) * 191 \ 255
                 fill = New SolidBrush(Color.FromArgb(level, level, level))
             ElseIf fillTextures AndAlso feat.texture IsNot Nothing Then
                 fill = New TextureBrush(feat.texture)

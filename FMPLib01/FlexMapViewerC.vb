@@ -31,7 +31,6 @@ Public Class FlexMapViewerC
     Public Property ZoomFactor As Single = 1
     Public Property OffSetX As Integer
     Public Property OffSetY As Integer
-    Public Property ShowPaths As Boolean
     Public Property ShowLabels As Boolean
     Public Property ShowScale As Boolean
     Public Property ShowGrid As Boolean
@@ -63,6 +62,20 @@ Public Class FlexMapViewerC
         g.Dispose()
         Return bm
     End Function
+
+    Private m_showPaths As Boolean
+    ''' <summary>
+    ''' Whether the features' paths are outlined; setting it redraws the map.
+    ''' </summary>
+    Public Property ShowPaths() As Boolean
+        Get
+            Return m_showPaths
+        End Get
+        Set(ByVal value As Boolean)
+            m_showPaths = value
+            RedrawMap()
+        End Set
+    End Property
 
     Public Property FMPData() As FlexMapData
         Get
@@ -191,18 +204,18 @@ Public Class FlexMapViewerC
     End Sub
 
     ''' <summary>
-    ''' With ShowScale, a bar of MapScale.PixelCount pixels at the lower left of the map, marked with
+    ''' With ShowScale, a bar of MapScale.PixelCount pixels at the top left of the map, marked with
     ''' MilesPerPixelCount and the unit name.
     ''' </summary>
     Protected Sub DrawScale(ByRef g As Graphics)
         If Not ShowScale Then Exit Sub
-        Dim bar As New Rectangle(10, FMP.Height - 16, FMP.MapScale.PixelCount, 6)
-        g.FillRectangle(Brushes.White, bar)
-        g.DrawRectangle(Pens.Black, bar)
         Dim text As String = FMP.MapScale.MilesPerPixelCount & " " & FMP.unitName
         Dim textSize As SizeF = g.MeasureString(text, Font)
-        g.FillRectangle(Brushes.White, bar.X, bar.Y - textSize.Height - 2, textSize.Width, textSize.Height)
-        g.DrawString(text, Font, Brushes.Black, bar.X, bar.Y - textSize.Height - 2)
+        g.FillRectangle(Brushes.White, 10, 10, textSize.Width, textSize.Height)
+        g.DrawString(text, Font, Brushes.Black, 10, 10)
+        Dim bar As New Rectangle(10, 12 + CInt(textSize.Height), FMP.MapScale.PixelCount, 6)
+        g.FillRectangle(Brushes.White, bar)
+        g.DrawRectangle(Pens.Black, bar)
     End Sub
 
     ''' <summary>

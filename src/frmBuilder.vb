@@ -1191,6 +1191,8 @@ Public Class frmBuilder
             End If
         End If
         fmvMap.DrawFeaturePath(currentPath)
+        ' The map picture repaints without the dropped segment, and its Paint handler draws the path again.
+        picFullMap.Invalidate()
 
     End Sub
 
