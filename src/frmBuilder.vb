@@ -1191,8 +1191,9 @@ Public Class frmBuilder
             End If
         End If
         fmvMap.DrawFeaturePath(currentPath)
-        ' The map picture repaints without the dropped segment, and its Paint handler draws the path again.
-        picFullMap.Invalidate()
+        ' The map picture repaints without the dropped segment, then the path is drawn on it again.
+        picFullMap.Refresh()
+        DrawCurrentPath()
 
     End Sub
 
