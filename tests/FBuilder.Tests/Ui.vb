@@ -29,14 +29,15 @@ Friend Module Ui
     End Sub
 
     ''' <summary>
-    ''' Once a visible form of type T, titled title when one is given, opens, answer runs on it.
+    ''' Once a visible form of type T opens, whose title begins with title when one is given, answer
+    ''' runs on it.
     ''' </summary>
     Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T), Optional ByVal title As String = Nothing)
         Dim tmr As New System.Windows.Forms.Timer
         tmr.Interval = 50
         AddHandler tmr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms
-                                     If TypeOf f Is T AndAlso f.Visible AndAlso (title Is Nothing OrElse f.Text = title) Then
+                                     If TypeOf f Is T AndAlso f.Visible AndAlso (title Is Nothing OrElse f.Text.StartsWith(title)) Then
                                          tmr.Stop()
                                          Try
                                              answer(CType(f, T))
@@ -61,6 +62,58 @@ Friend Module Ui
         Application.DoEvents()
         Return builder
     End Function
+
+    ''' <summary>
+    ''' Makes a new map as the user does: File > New with a name and size, and a base feature named
+    ''' Base whose texture is one colour.
+    ''' </summary>
+    Sub NewMap(ByVal builder As frmBuilder, ByVal width As Integer, ByVal height As Integer, ByVal texture As Color)
+        WhenShown(Of frmNewMap)(Sub(dialog)
+                                    dialog.txtWidth.Text = CStr(width)
+                                    dialog.txtHeight.Text = CStr(height)
+                                    WhenShown(Of Properties)(Sub(props)
+                                                                 props.txtName.Text = "Base"
+                                                                 props.picTexture.Image = SolidImage(texture)
+                                                                 props.btnOK.PerformClick()
+                                                             End Sub)
+                                    dialog.btnCreateBaseFeature.PerformClick()
+                                    dialog.btnOK.PerformClick()
+                                End Sub)
+        builder.mnuNewMap.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next Open or Save As dialog by typing the path and confirming it, or the next
+    ''' Browse For Folder dialog by choosing the folder.
+    ''' </summary>
+    Sub AnswerFileDialog(ByVal title As String, ByVal path As String)
+        WhenShown(Of Form)(Sub(dialog)
+                               If title = "Browse For Folder" Then
+                                   CType(GetField(dialog, "owner"), FolderBrowserDialog).SelectedPath = path
+                                   ClickButton(dialog, "OK")
+                               Else
+                                   ' The file name box stands beside its label.
+                                   Dim nameTop As Integer
+                                   For Each c As Control In dialog.Controls
+                                       If TypeOf c Is Label AndAlso c.Text = "File name:" Then nameTop = c.Top
+                                   Next
+                                   For Each c As Control In dialog.Controls
+                                       If c.GetType() Is GetType(ComboBox) AndAlso Math.Abs(c.Top - nameTop) < 10 Then c.Text = path
+                                   Next
+                                   ClickButton(dialog, If(title = "Open", "Open", "Save"))
+                               End If
+                           End Sub, title)
+    End Sub
+
+    Sub ClickButton(ByVal parent As Control, ByVal text As String)
+        For Each c As Control In parent.Controls
+            If TypeOf c Is Button AndAlso c.Text = text Then
+                CType(c, Button).PerformClick()
+                Return
+            End If
+        Next
+        Throw New ArgumentException("No button " & text)
+    End Sub
 
     ''' <summary>
     ''' Clicks a toolbar button as the user does: a toggle button flips before ButtonClick.
@@ -100,12 +153,12 @@ Friend Module Ui
     End Function
 
     Function GetField(ByVal target As Object, ByVal name As String) As Object
-        Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
+        Dim tp As Type = target.GetType()
+        Do While tp.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic) Is Nothing
+            tp = tp.BaseType
+        Loop
+        Return tp.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
     End Function
-
-    Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
-        target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(target, value)
-    End Sub
 
     Function SolidImage(ByVal c As Color) As Bitmap
         Dim bm As New Bitmap(16, 16)
