@@ -22,4 +22,51 @@ Public Module DrawingFunctions
         Return CSng(Math.Sqrt(ex * ex + ey * ey + ez * ez))
     End Function
 
+    ''' <summary>
+    ''' Returns the outline of a band width wide along the path's points, which GraphicsPath.Widen would
+    ''' give where GDI+ implements it (Mono's does not): each side runs half the width from the line,
+    ''' and the sides meet at each bend. A path of fewer than two distinct points comes back as it is.
+    ''' </summary>
+    Public Function WidenPath(ByVal gPath As Drawing2D.GraphicsPath, ByVal width As Single) As Drawing2D.GraphicsPath
+        Dim pts As New List(Of PointF)
+        If gPath.PointCount > 0 Then
+            For Each pt As PointF In gPath.PathPoints
+                If pts.Count = 0 OrElse pts(pts.Count - 1) <> pt Then pts.Add(pt)
+            Next
+        End If
+        If pts.Count < 2 Then Return gPath
+
+        Dim last As Integer = pts.Count - 1
+        Dim leftSide(last), rightSide(last) As PointF
+        For i As Integer = 0 To last
+            Dim before As PointF = UnitNormal(pts(Math.Max(i - 1, 0)), pts(Math.Max(i, 1)))
+            Dim after As PointF = UnitNormal(pts(Math.Min(i, last - 1)), pts(Math.Min(i + 1, last)))
+            ' The offset along the mean of the two normals that keeps each side half the width from
+            ' both segments; a line that turns right back is offset along the first normal.
+            Dim mx As Single = before.X + after.X
+            Dim my As Single = before.Y + after.Y
+            Dim dot As Single = mx * before.X + my * before.Y
+            If dot < 0.1 Then
+                mx = before.X * 2
+                my = before.Y * 2
+                dot = 2
+            End If
+            Dim offset As New PointF(mx * width / 2 / dot, my * width / 2 / dot)
+            leftSide(i) = New PointF(pts(i).X + offset.X, pts(i).Y + offset.Y)
+            rightSide(i) = New PointF(pts(i).X - offset.X, pts(i).Y - offset.Y)
+        Next
+        Array.Reverse(rightSide)
+
+        Dim band As New Drawing2D.GraphicsPath
+        band.AddLines(leftSide)
+        band.AddLines(rightSide)
+        band.CloseFigure()
+        Return band
+    End Function
+
+    Private Function UnitNormal(ByVal a As PointF, ByVal b As PointF) As PointF
+        Dim length As Single = CSng(Math.Sqrt((b.X - a.X) ^ 2 + (b.Y - a.Y) ^ 2))
+        Return New PointF(-(b.Y - a.Y) / length, (b.X - a.X) / length)
+    End Function
+
 End Module

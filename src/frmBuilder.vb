@@ -246,8 +246,9 @@ Public Class frmBuilder
         Try
             ' Widen turns the line into the outline of a stroke pathWidth pixels wide, so the
             ' stored shape is a band around the drawn line, e.g. width 6 gives 3 pixels on each
-            ' side. The line itself is not kept.
-            currentPath.Widen(New Pen(Color.Yellow, pathWidth))
+            ' side. The line itself is not kept. GDI+ under Mono leaves GraphicsPath.Widen undone, so
+            ' DrawingFunctions makes the outline.
+            currentPath = DrawingFunctions.WidenPath(currentPath, pathWidth)
             ' The path list is created on first use with room for 25 paths and grows past that as
             ' needed.
             If workingFeature.graphPaths Is Nothing Then workingFeature.graphPaths = New ArrayList(25)

@@ -200,6 +200,55 @@ Public Class MapJobsTests
     End Sub
 
     <Fact>
+    Public Sub TheFeatureListAddsEditsLoadsTexturesAndRemoves()
+        Run(Sub()
+                Dim builder As frmBuilder = StartBuilder()
+                Try
+                    NewMap(builder, 100, 100, Color.Red)
+                    Dim list As FeatureEdit = builder.feeFeatureProperties
+                    WhenShown(Of Properties)(Sub(props)
+                                                 props.txtName.Text = "Marsh"
+                                                 props.picTexture.Image = SolidImage(Color.Olive)
+                                                 props.btnOK.PerformClick()
+                                             End Sub)
+                    list.btnAddFeature.PerformClick()
+                    Dim marsh As Feature = CType(builder.fmvMap.FMPData.Features(1), Feature)
+                    Assert.IsType(Of ElevationFeature)(marsh)
+
+                    list.lstFeatures.SelectedIndex = 1
+                    Assert.Same(marsh.texture, list.picTexture.Image)
+                    Assert.Equal("Feature Type: Marsh", list.tvwProperties.Nodes(0).Text)
+
+                    ' The preview shows what each move type keeps of its speed in the chosen class.
+                    Dim preview() As String = Nothing
+                    WhenShown(Of Properties)(Sub(props)
+                                                 props.cmbMoveClass.SelectedIndex = 5
+                                                 preview = {props.lblMove1.Text, props.lblMove10.Text}
+                                                 props.txtName.Text = "Lake"
+                                                 props.btnOK.PerformClick()
+                                             End Sub)
+                    list.btnEditFeature.PerformClick()
+                    Assert.Equal({"NA", "100%"}, preview)
+                    Assert.Equal({"Lake", "5"}, {list.lstFeatures.Items(1).ToString(), CStr(marsh.moveClass)})
+
+                    Dim file As String = TempPath("green.bmp")
+                    SolidImage(Color.Lime).Save(file, Imaging.ImageFormat.Bmp)
+                    list.lstFeatures.SelectedIndex = 1
+                    AnswerFileDialog("Open", file)
+                    list.btnLoadTexture.PerformClick()
+                    Assert.Equal(Color.Lime.ToArgb(), CType(marsh.texture, Bitmap).GetPixel(2, 2).ToArgb())
+
+                    list.lstFeatures.SelectedIndex = 1
+                    list.btnRemoveFeature.PerformClick()
+                    Assert.Equal(1, builder.fmvMap.FMPData.Features.Count)
+                    Assert.Equal(1, list.lstFeatures.Items.Count)
+                Finally
+                    builder.Dispose()
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub MovementChartsApplyGoodEditsRefuseBadOnesAndResetToDefault()
         Run(Sub()
                 Dim builder As frmBuilder = StartBuilder()
