@@ -7,11 +7,10 @@ Imports System.Drawing.Drawing2D
 Public Class MapEditingTests
 
     ''' <summary>
-    ''' A 200 by 150 map with a red base feature and a blue feature named Water, added through the
-    ''' feature list.
+    ''' Makes a 200 by 150 map with a red base feature and adds a blue feature named Water through
+    ''' the feature list.
     ''' </summary>
-    Private Shared Function BuilderWithWater() As frmBuilder
-        Dim builder As frmBuilder = StartBuilder()
+    Private Shared Sub AddWater(ByVal builder As frmBuilder)
         NewMap(builder, 200, 150, Color.Red)
         WhenShown(Of Properties)(Sub(props)
                                      props.txtName.Text = "Water"
@@ -19,8 +18,7 @@ Public Class MapEditingTests
                                      props.btnOK.PerformClick()
                                  End Sub)
         builder.feeFeatureProperties.btnAddFeature.PerformClick()
-        Return builder
-    End Function
+    End Sub
 
     Private Shared Function Water(ByVal builder As frmBuilder) As Feature
         Return CType(builder.fmvMap.FMPData.Features(1), Feature)
@@ -39,244 +37,212 @@ Public Class MapEditingTests
 
     <Fact>
     Public Sub ClosingADrawnShapeAddsItToTheFeatureWithItsTexture()
-        Run(Sub()
-                Dim builder As frmBuilder = BuilderWithWater()
-                Try
-                    DrawWaterSquare(builder, 20, 20, 80)
-                    Assert.Equal(1, Water(builder).graphPaths.Count)
-                    Assert.Equal(Color.Blue.ToArgb(), builder.fmvMap.MapBitmap.GetPixel(60, 50).ToArgb())
-                    Assert.Equal(Color.Red.ToArgb(), builder.fmvMap.MapBitmap.GetPixel(150, 120).ToArgb())
-                Finally
-                    builder.Dispose()
-                End Try
+        RunBuilder(Sub(builder)
+                AddWater(builder)
+                DrawWaterSquare(builder, 20, 20, 80)
+                Assert.Equal(1, Water(builder).graphPaths.Count)
+                Assert.Equal(Color.Blue.ToArgb(), builder.fmvMap.MapBitmap.GetPixel(60, 50).ToArgb())
+                Assert.Equal(Color.Red.ToArgb(), builder.fmvMap.MapBitmap.GetPixel(150, 120).ToArgb())
             End Sub)
     End Sub
 
     <Fact>
     Public Sub UndoDropsTheLastSegmentAndWidenMakesABandOfTheWidth()
-        Run(Sub()
-                Dim builder As frmBuilder = BuilderWithWater()
-                Try
-                    builder.feeFeatureProperties.lstFeatures.SelectedIndex = 1
-                    ClickTool(builder, "Draw")
-                    ClickMap(builder, 20, 50)
-                    ClickMap(builder, 100, 50)
-                    ClickMap(builder, 100, 120)
-                    ClickTool(builder, "Undo")
-                    Assert.Equal({New PointF(20, 50), New PointF(100, 50)}, CType(GetField(builder, "currentPath"), GraphicsPath).PathPoints)
+        RunBuilder(Sub(builder)
+                AddWater(builder)
+                builder.feeFeatureProperties.lstFeatures.SelectedIndex = 1
+                ClickTool(builder, "Draw")
+                ClickMap(builder, 20, 50)
+                ClickMap(builder, 100, 50)
+                ClickMap(builder, 100, 120)
+                ClickTool(builder, "Undo")
+                Assert.Equal({New PointF(20, 50), New PointF(100, 50)}, CType(GetField(builder, "currentPath"), GraphicsPath).PathPoints)
 
-                    WhenShown(Of frmWidth)(Sub(w)
-                                               w.numWidth.Value = 10
-                                               w.btnOK.PerformClick()
-                                           End Sub)
-                    ClickTool(builder, "Widen")
-                    Dim band As RectangleF = CType(Water(builder).graphPaths(0), GraphicsPath).GetBounds()
-                    Assert.InRange(band.Top, 44, 46)
-                    Assert.InRange(band.Bottom, 54, 56)
-                    Assert.InRange(band.Right, 99, 101)
-                    Assert.Equal(Color.Blue.ToArgb(), builder.fmvMap.MapBitmap.GetPixel(60, 51).ToArgb())
-                Finally
-                    builder.Dispose()
-                End Try
+                WhenShown(Of frmWidth)(Sub(w)
+                                           w.numWidth.Value = 10
+                                           w.btnOK.PerformClick()
+                                       End Sub)
+                ClickTool(builder, "Widen")
+                Dim band As RectangleF = CType(Water(builder).graphPaths(0), GraphicsPath).GetBounds()
+                Assert.InRange(band.Top, 44, 46)
+                Assert.InRange(band.Bottom, 54, 56)
+                Assert.InRange(band.Right, 99, 101)
+                Assert.Equal(Color.Blue.ToArgb(), builder.fmvMap.MapBitmap.GetPixel(60, 51).ToArgb())
             End Sub)
     End Sub
 
     <Fact>
     Public Sub EachBridgeKindIsPlacedListedAndRemoved()
-        Run(Sub()
-                Dim builder As frmBuilder = BuilderWithWater()
-                Try
-                    ClickTool(builder, "Draw")
-                    Dim tools() As String = {"T.Bridge", "S.Bridge", "Bridge", "H.Bridge"}
-                    For i As Integer = 0 To 3
-                        ClickTool(builder, tools(i))
-                        ClickMap(builder, 30 + i * 40, 70)
-                    Next
-                    Dim bridges As ArrayList = builder.fmvMap.FMPData.Bridges
-                    Assert.Equal(4, bridges.Count)
-                    For i As Integer = 0 To 3
-                        Dim br As FlexMapData.Bridge = CType(bridges(i), FlexMapData.Bridge)
-                        Assert.Equal(CType(i, FlexMapData.BridgeType), br.type)
-                        Assert.Equal(br.type.ToString(), br.name)
-                        Assert.Equal({30 + i * 40, 70, 100}, {br.x, br.y, br.integrity})
-                    Next
-                    Assert.Equal(4, builder.lstBridges.Items.Count)
+        RunBuilder(Sub(builder)
+                AddWater(builder)
+                ClickTool(builder, "Draw")
+                Dim tools() As String = {"T.Bridge", "S.Bridge", "Bridge", "H.Bridge"}
+                For i As Integer = 0 To 3
+                    ClickTool(builder, tools(i))
+                    ClickMap(builder, 30 + i * 40, 70)
+                Next
+                Dim bridges As ArrayList = builder.fmvMap.FMPData.Bridges
+                Assert.Equal(4, bridges.Count)
+                For i As Integer = 0 To 3
+                    Dim br As FlexMapData.Bridge = CType(bridges(i), FlexMapData.Bridge)
+                    Assert.Equal(CType(i, FlexMapData.BridgeType), br.type)
+                    Assert.Equal(br.type.ToString(), br.name)
+                    Assert.Equal({30 + i * 40, 70, 100}, {br.x, br.y, br.integrity})
+                Next
+                Assert.Equal(4, builder.lstBridges.Items.Count)
 
-                    builder.tabAlternate.SelectedTab = builder.tabBridges
-                    builder.lstBridges.SelectedIndex = 1
-                    builder.btnRemoveBridge.PerformClick()
-                    Assert.Equal(3, bridges.Count)
-                    Assert.DoesNotContain("SmallBridge", From b As FlexMapData.Bridge In bridges Select b.name)
-                    Assert.Equal(3, builder.lstBridges.Items.Count)
-                Finally
-                    builder.Dispose()
-                End Try
+                builder.tabAlternate.SelectedTab = builder.tabBridges
+                builder.lstBridges.SelectedIndex = 1
+                builder.btnRemoveBridge.PerformClick()
+                Assert.Equal(3, bridges.Count)
+                Assert.DoesNotContain("SmallBridge", From b As FlexMapData.Bridge In bridges Select b.name)
+                Assert.Equal(3, builder.lstBridges.Items.Count)
             End Sub)
     End Sub
 
     <Fact>
     Public Sub ALabelTakesItsTextAndColoursAndCancelPlacesNothing()
-        Run(Sub()
-                Dim builder As frmBuilder = BuilderWithWater()
-                Try
-                    ClickTool(builder, "Draw")
-                    ClickTool(builder, "Label")
-                    WhenShown(Of frmStringEntry)(Sub(entry)
-                                                     entry.txtString.Text = "Ford"
-                                                     entry.LabelForeColor = Color.Navy
-                                                     entry.LabelBackColor = Color.Yellow
-                                                     entry.btnOK.PerformClick()
-                                                 End Sub)
-                    ClickMap(builder, 50, 60)
-                    WhenShown(Of frmStringEntry)(Sub(entry) entry.btnCancel.PerformClick())
-                    ClickMap(builder, 120, 60)
+        RunBuilder(Sub(builder)
+                AddWater(builder)
+                ClickTool(builder, "Draw")
+                ClickTool(builder, "Label")
+                WhenShown(Of frmStringEntry)(Sub(entry)
+                                                 entry.txtString.Text = "Ford"
+                                                 entry.LabelForeColor = Color.Navy
+                                                 entry.LabelBackColor = Color.Yellow
+                                                 entry.btnOK.PerformClick()
+                                             End Sub)
+                ClickMap(builder, 50, 60)
+                WhenShown(Of frmStringEntry)(Sub(entry) entry.btnCancel.PerformClick())
+                ClickMap(builder, 120, 60)
 
-                    Assert.Equal(1, builder.fmvMap.FMPData.Labels.Count)
-                    Dim lb As FlexMapData.MapLabel = CType(builder.fmvMap.FMPData.Labels(0), FlexMapData.MapLabel)
-                    Assert.Equal({"Ford", "50", "60"}, {lb.text, CStr(lb.x), CStr(lb.y)})
-                    Assert.Equal({Color.Navy, Color.Yellow}, {lb.foreColor, lb.backgroundColor})
-                    Assert.Equal("Ford", builder.lstLabels.Items(0).ToString())
-                Finally
-                    builder.Dispose()
-                End Try
+                Assert.Equal(1, builder.fmvMap.FMPData.Labels.Count)
+                Dim lb As FlexMapData.MapLabel = CType(builder.fmvMap.FMPData.Labels(0), FlexMapData.MapLabel)
+                Assert.Equal({"Ford", "50", "60"}, {lb.text, CStr(lb.x), CStr(lb.y)})
+                Assert.Equal({Color.Navy, Color.Yellow}, {lb.foreColor, lb.backgroundColor})
+                Assert.Equal("Ford", builder.lstLabels.Items(0).ToString())
             End Sub)
     End Sub
 
     <Fact>
     Public Sub RoadsRunFromClickToClickAndMajorRoadsAreToldApart()
-        Run(Sub()
-                Dim builder As frmBuilder = BuilderWithWater()
-                Try
-                    ClickTool(builder, "Draw")
-                    ClickTool(builder, "Road")
-                    ClickMap(builder, 10, 20)
-                    ClickMap(builder, 60, 20)
-                    ClickMap(builder, 60, 70)
-                    ClickTool(builder, "M.Road")
-                    ClickMap(builder, 100, 100)
-                    ClickMap(builder, 180, 100)
+        RunBuilder(Sub(builder)
+                AddWater(builder)
+                ClickTool(builder, "Draw")
+                ClickTool(builder, "Road")
+                ClickMap(builder, 10, 20)
+                ClickMap(builder, 60, 20)
+                ClickMap(builder, 60, 70)
+                ClickTool(builder, "M.Road")
+                ClickMap(builder, 100, 100)
+                ClickMap(builder, 180, 100)
 
-                    Dim roads As ArrayList = builder.fmvMap.FMPData.Roads
-                    Assert.Equal(3, roads.Count)
-                    Dim lines As New List(Of String)
-                    For Each rd As Road In roads
-                        lines.Add(rd.StartPoint.ToString() & rd.EndPoint.ToString() & rd.MajorRoad)
-                    Next
-                    Assert.Equal({New Point(10, 20).ToString() & New Point(60, 20).ToString() & "False",
-                                  New Point(60, 20).ToString() & New Point(60, 70).ToString() & "False",
-                                  New Point(100, 100).ToString() & New Point(180, 100).ToString() & "True"}, lines.ToArray())
-                    Dim picture As Bitmap = builder.fmvMap.MapBitmap
-                    Assert.NotEqual(picture.GetPixel(30, 20).ToArgb(), picture.GetPixel(140, 100).ToArgb())
-                    Assert.NotEqual(Color.Red.ToArgb(), picture.GetPixel(140, 102).ToArgb())
-                    Assert.Equal(Color.Red.ToArgb(), picture.GetPixel(30, 22).ToArgb())
-                Finally
-                    builder.Dispose()
-                End Try
+                Dim roads As ArrayList = builder.fmvMap.FMPData.Roads
+                Assert.Equal(3, roads.Count)
+                Dim lines As New List(Of String)
+                For Each rd As Road In roads
+                    lines.Add(rd.StartPoint.ToString() & rd.EndPoint.ToString() & rd.MajorRoad)
+                Next
+                Assert.Equal({New Point(10, 20).ToString() & New Point(60, 20).ToString() & "False",
+                              New Point(60, 20).ToString() & New Point(60, 70).ToString() & "False",
+                              New Point(100, 100).ToString() & New Point(180, 100).ToString() & "True"}, lines.ToArray())
+                Dim picture As Bitmap = builder.fmvMap.MapBitmap
+                Assert.NotEqual(picture.GetPixel(30, 20).ToArgb(), picture.GetPixel(140, 100).ToArgb())
+                Assert.NotEqual(Color.Red.ToArgb(), picture.GetPixel(140, 102).ToArgb())
+                Assert.Equal(Color.Red.ToArgb(), picture.GetPixel(30, 22).ToArgb())
             End Sub)
     End Sub
 
     <Fact>
     Public Sub SelectThenDelRemovesTheItemOfEachKind()
-        Run(Sub()
-                Dim builder As frmBuilder = BuilderWithWater()
-                Try
-                    DrawWaterSquare(builder, 20, 20, 40)
-                    Dim map As FlexMapData = builder.fmvMap.FMPData
-                    ClickTool(builder, "Draw")
-                    ClickTool(builder, "Label")
-                    WhenShown(Of frmStringEntry)(Sub(entry) entry.btnOK.PerformClick())
-                    ClickMap(builder, 100, 30)
-                    ClickTool(builder, "Road")
-                    ClickMap(builder, 100, 120)
-                    ClickMap(builder, 180, 120)
-                    Dim tools() As String = {"T.Bridge", "S.Bridge", "Bridge", "H.Bridge"}
-                    For i As Integer = 0 To 3
-                        ClickTool(builder, tools(i))
-                        ClickMap(builder, 20 + i * 40, 90)
-                    Next
-                    Assert.Equal({1, 1, 4}, {map.Labels.Count, map.Roads.Count, map.Bridges.Count})
-                    ClickTool(builder, "Select")
+        RunBuilder(Sub(builder)
+                AddWater(builder)
+                DrawWaterSquare(builder, 20, 20, 40)
+                Dim map As FlexMapData = builder.fmvMap.FMPData
+                ClickTool(builder, "Draw")
+                ClickTool(builder, "Label")
+                WhenShown(Of frmStringEntry)(Sub(entry) entry.btnOK.PerformClick())
+                ClickMap(builder, 100, 30)
+                ClickTool(builder, "Road")
+                ClickMap(builder, 100, 120)
+                ClickMap(builder, 180, 120)
+                Dim tools() As String = {"T.Bridge", "S.Bridge", "Bridge", "H.Bridge"}
+                For i As Integer = 0 To 3
+                    ClickTool(builder, tools(i))
+                    ClickMap(builder, 20 + i * 40, 90)
+                Next
+                Assert.Equal({1, 1, 4}, {map.Labels.Count, map.Roads.Count, map.Bridges.Count})
+                ClickTool(builder, "Select")
 
-                    ClickMap(builder, 40, 40)
-                    Assert.Same(Water(builder), builder.fmvMap.SelectedFeature)
-                    Assert.Equal("Feature Type: Water", builder.tvwSelectedFeatureProperties.Nodes(0).Text)
+                ClickMap(builder, 40, 40)
+                Assert.Same(Water(builder), builder.fmvMap.SelectedFeature)
+                Assert.Equal("Feature Type: Water", builder.tvwSelectedFeatureProperties.Nodes(0).Text)
+                ClickTool(builder, "Del")
+                Assert.Equal(0, Water(builder).graphPaths.Count)
+
+                ClickTool(builder, "Label")
+                ClickMap(builder, 102, 31)
+                ClickTool(builder, "Del")
+                Assert.Equal(0, map.Labels.Count)
+
+                ClickTool(builder, "Road")
+                ClickMap(builder, 190, 121)
+                Assert.Null(builder.fmvMap.SelectedRoad)
+                ClickMap(builder, 140, 122)
+                ClickTool(builder, "Del")
+                Assert.Equal(0, map.Roads.Count)
+
+                For i As Integer = 3 To 0 Step -1
+                    ClickTool(builder, tools(i))
+                    ClickMap(builder, 21 + i * 40, 91)
                     ClickTool(builder, "Del")
-                    Assert.Equal(0, Water(builder).graphPaths.Count)
-
-                    ClickTool(builder, "Label")
-                    ClickMap(builder, 102, 31)
-                    ClickTool(builder, "Del")
-                    Assert.Equal(0, map.Labels.Count)
-
-                    ClickTool(builder, "Road")
-                    ClickMap(builder, 190, 121)
-                    Assert.Null(builder.fmvMap.SelectedRoad)
-                    ClickMap(builder, 140, 122)
-                    ClickTool(builder, "Del")
-                    Assert.Equal(0, map.Roads.Count)
-
-                    For i As Integer = 3 To 0 Step -1
-                        ClickTool(builder, tools(i))
-                        ClickMap(builder, 21 + i * 40, 91)
-                        ClickTool(builder, "Del")
-                        Assert.Equal(i, map.Bridges.Count)
-                    Next
-                Finally
-                    builder.Dispose()
-                End Try
+                    Assert.Equal(i, map.Bridges.Count)
+                Next
             End Sub)
     End Sub
 
     <Fact>
     Public Sub MoveVertexDragsTheNearestCornerWithinRange()
-        Run(Sub()
-                Dim builder As frmBuilder = BuilderWithWater()
-                Try
-                    DrawWaterSquare(builder, 20, 20, 10)
-                    ClickTool(builder, "Select")
-                    ClickMap(builder, 25, 25)
-                    ClickTool(builder, "M Vertex")
-                    Dim square As GraphicsPath = CType(Water(builder).graphPaths(0), GraphicsPath)
+        RunBuilder(Sub(builder)
+                AddWater(builder)
+                DrawWaterSquare(builder, 20, 20, 10)
+                ClickTool(builder, "Select")
+                ClickMap(builder, 25, 25)
+                ClickTool(builder, "M Vertex")
+                Dim square As GraphicsPath = CType(Water(builder).graphPaths(0), GraphicsPath)
 
-                    ' Out of range of every corner: nothing is picked and nothing moves.
-                    ClickMap(builder, 70, 70)
-                    Assert.Contains(New PointF(20, 20), square.PathPoints)
+                ' Out of range of every corner: nothing is picked and nothing moves.
+                ClickMap(builder, 70, 70)
+                Assert.Contains(New PointF(20, 20), square.PathPoints)
 
-                    ' (23, 21) is nearer (20, 20) than (30, 20).
-                    Dim press As New MouseEventArgs(MouseButtons.Left, 1, 23, 21, 0)
-                    Dim drop As New MouseEventArgs(MouseButtons.Left, 0, 5, 8, 0)
-                    Raise(builder.picFullMap, "OnMouseDown", press)
-                    Raise(builder.picFullMap, "OnMouseMove", drop)
-                    Raise(builder.picFullMap, "OnMouseUp", drop)
-                    Assert.Equal({New PointF(5, 8), New PointF(30, 20), New PointF(30, 30), New PointF(20, 30)}, square.PathPoints)
-                Finally
-                    builder.Dispose()
-                End Try
+                ' (23, 21) is nearer (20, 20) than (30, 20).
+                Dim press As New MouseEventArgs(MouseButtons.Left, 1, 23, 21, 0)
+                Dim drop As New MouseEventArgs(MouseButtons.Left, 0, 5, 8, 0)
+                Raise(builder.picFullMap, "OnMouseDown", press)
+                Raise(builder.picFullMap, "OnMouseMove", drop)
+                Raise(builder.picFullMap, "OnMouseUp", drop)
+                Assert.Equal({New PointF(5, 8), New PointF(30, 20), New PointF(30, 30), New PointF(20, 30)}, square.PathPoints)
             End Sub)
     End Sub
 
     <Fact>
     Public Sub ClicksOnTheZoomedPictureReachTheMapAtItsOwnScale()
-        Run(Sub()
-                Dim builder As frmBuilder = BuilderWithWater()
-                Try
-                    builder.mnuZoomIn.PerformClick()
-                    builder.mnuZoomIn.PerformClick()
-                    Assert.Equal(New Size(300, 225), builder.picFullMap.Size)
-                    Raise(builder.picFullMap, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 150, 60, 0))
-                    Assert.Equal("100 , 40", builder.lblDataBar.Text)
+        RunBuilder(Sub(builder)
+                AddWater(builder)
+                builder.mnuZoomIn.PerformClick()
+                builder.mnuZoomIn.PerformClick()
+                Assert.Equal(New Size(300, 225), builder.picFullMap.Size)
+                Raise(builder.picFullMap, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 150, 60, 0))
+                Assert.Equal("100 , 40", builder.lblDataBar.Text)
 
-                    ClickTool(builder, "Draw")
-                    ClickTool(builder, "T.Bridge")
-                    ClickMap(builder, 150, 60)
-                    Dim br As FlexMapData.Bridge = CType(builder.fmvMap.FMPData.Bridges(0), FlexMapData.Bridge)
-                    Assert.Equal({100, 40}, {br.x, br.y})
+                ClickTool(builder, "Draw")
+                ClickTool(builder, "T.Bridge")
+                ClickMap(builder, 150, 60)
+                Dim br As FlexMapData.Bridge = CType(builder.fmvMap.FMPData.Bridges(0), FlexMapData.Bridge)
+                Assert.Equal({100, 40}, {br.x, br.y})
 
-                    builder.mnuZoomNormal.PerformClick()
-                    Assert.Equal(New Size(200, 150), builder.picFullMap.Size)
-                Finally
-                    builder.Dispose()
-                End Try
+                builder.mnuZoomNormal.PerformClick()
+                Assert.Equal(New Size(200, 150), builder.picFullMap.Size)
             End Sub)
     End Sub
 

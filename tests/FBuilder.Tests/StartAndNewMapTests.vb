@@ -23,45 +23,40 @@ Public Class StartAndNewMapTests
 
     <Fact>
     Public Sub NewMapShowsTheBaseFeatureTextureAtTheMapSize()
-        Run(Sub()
-                Dim builder As frmBuilder = StartBuilder()
+        RunBuilder(Sub(builder)
                 Dim refusal As String = Nothing
-                Try
-                    WhenShown(Of frmNewMap)(
-                        Sub(dialog)
-                            dialog.txtName.Text = "Ridge"
-                            dialog.txtWidth.Text = "300"
-                            dialog.txtHeight.Text = "200"
-                            WhenShown(Of Properties)(
-                                Sub(props)
-                                    ' OK without a texture is refused with a message, and the dialog stays open.
-                                    WhenShown(Of Form)(Sub(box)
-                                                           refusal = box.Text
-                                                           box.Close()
-                                                       End Sub, "Select Texture")
-                                    props.btnOK.PerformClick()
-                                    Assert.True(props.Visible)
-                                    props.txtName.Text = "Grass"
-                                    props.picTexture.Image = SolidImage(Color.Red)
-                                    props.btnOK.PerformClick()
-                                End Sub)
-                            dialog.btnCreateBaseFeature.PerformClick()
-                            dialog.btnOK.PerformClick()
-                        End Sub)
-                    ClickTool(builder, "New")
+                WhenShown(Of frmNewMap)(
+                    Sub(dialog)
+                        dialog.txtName.Text = "Ridge"
+                        dialog.txtWidth.Text = "300"
+                        dialog.txtHeight.Text = "200"
+                        WhenShown(Of Properties)(
+                            Sub(props)
+                                ' OK without a texture is refused with a message, and the dialog stays open.
+                                WhenShown(Of Form)(Sub(box)
+                                                       refusal = box.Text
+                                                       box.Close()
+                                                   End Sub, "Select Texture")
+                                props.btnOK.PerformClick()
+                                Assert.True(props.Visible)
+                                props.txtName.Text = "Grass"
+                                props.picTexture.Image = SolidImage(Color.Red)
+                                props.btnOK.PerformClick()
+                            End Sub)
+                        dialog.btnCreateBaseFeature.PerformClick()
+                        dialog.btnOK.PerformClick()
+                    End Sub)
+                ClickTool(builder, "New")
 
-                    Assert.Equal("Select Texture", refusal)
-                    Dim picture As Bitmap = builder.fmvMap.MapBitmap
-                    Assert.Equal(New Size(300, 200), picture.Size)
-                    Assert.Equal(Color.Red.ToArgb(), picture.GetPixel(299, 199).ToArgb())
-                    Assert.Equal(New Size(300, 200), builder.picFullMap.BackgroundImage.Size)
-                    Assert.NotNull(builder.picOverviewMap.BackgroundImage)
-                    Assert.Equal("Grass", builder.feeFeatureProperties.lstFeatures.Items(0).ToString())
-                    Assert.Equal("Ridge", builder.txtMapName.Text)
-                    Assert.Equal("300", builder.txtMapWidth.Text)
-                Finally
-                    builder.Dispose()
-                End Try
+                Assert.Equal("Select Texture", refusal)
+                Dim picture As Bitmap = builder.fmvMap.MapBitmap
+                Assert.Equal(New Size(300, 200), picture.Size)
+                Assert.Equal(Color.Red.ToArgb(), picture.GetPixel(299, 199).ToArgb())
+                Assert.Equal(New Size(300, 200), builder.picFullMap.BackgroundImage.Size)
+                Assert.NotNull(builder.picOverviewMap.BackgroundImage)
+                Assert.Equal("Grass", builder.feeFeatureProperties.lstFeatures.Items(0).ToString())
+                Assert.Equal("Ridge", builder.txtMapName.Text)
+                Assert.Equal("300", builder.txtMapWidth.Text)
             End Sub)
     End Sub
 

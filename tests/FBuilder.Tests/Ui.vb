@@ -29,6 +29,20 @@ Friend Module Ui
     End Sub
 
     ''' <summary>
+    ''' Runs body on a builder started as the program starts it, and closes the builder after.
+    ''' </summary>
+    Sub RunBuilder(ByVal body As Action(Of frmBuilder))
+        Run(Sub()
+                Dim builder As frmBuilder = StartBuilder()
+                Try
+                    body(builder)
+                Finally
+                    builder.Dispose()
+                End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Once a visible form of type T opens, whose title begins with title when one is given, answer
     ''' runs on it.
     ''' </summary>
