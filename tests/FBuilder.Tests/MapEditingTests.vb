@@ -72,6 +72,23 @@ Public Class MapEditingTests
     End Sub
 
     <Fact>
+    Public Sub BackspaceUndoesAndEnterClosesThePathBeingDrawn()
+        RunBuilder(Sub(builder)
+                AddWater(builder)
+                builder.feeFeatureProperties.lstFeatures.SelectedIndex = 1
+                ClickTool(builder, "Draw")
+                ClickMap(builder, 20, 20)
+                ClickMap(builder, 100, 20)
+                ClickMap(builder, 100, 100)
+                ClickMap(builder, 20, 100)
+                Raise(builder.fmvMap, "OnKeyDown", New KeyEventArgs(Keys.Back))
+                Raise(builder.fmvMap, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                Dim shape As GraphicsPath = CType(Water(builder).graphPaths(0), GraphicsPath)
+                Assert.Equal({New PointF(20, 20), New PointF(100, 20), New PointF(100, 100)}, shape.PathPoints)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub EachBridgeKindIsPlacedListedAndRemoved()
         RunBuilder(Sub(builder)
                 AddWater(builder)
