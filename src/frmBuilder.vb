@@ -853,6 +853,7 @@ Public Class frmBuilder
         End If
 
     End Sub
+
     Private Sub picFullMap_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If ActiveMode = PointerMode.EditVertex Then
             fmvMap.TestSelectVertex(MapMouseArgs(e), picFullMap, ZoomFactor)
