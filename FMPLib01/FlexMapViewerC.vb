@@ -31,6 +31,7 @@ Public Class FlexMapViewerC
     Public Property ZoomFactor As Single = 1
     Public Property OffSetX As Integer
     Public Property OffSetY As Integer
+    Public Property ShowPaths As Boolean
     Public Property ShowLabels As Boolean
     Public Property ShowScale As Boolean
     Public Property ShowGrid As Boolean
@@ -62,20 +63,6 @@ Public Class FlexMapViewerC
         g.Dispose()
         Return bm
     End Function
-
-    Private m_showPaths As Boolean
-    ''' <summary>
-    ''' Whether the features' paths are outlined; setting it redraws the map.
-    ''' </summary>
-    Public Property ShowPaths() As Boolean
-        Get
-            Return m_showPaths
-        End Get
-        Set(ByVal value As Boolean)
-            m_showPaths = value
-            RedrawMap()
-        End Set
-    End Property
 
     Public Property FMPData() As FlexMapData
         Get

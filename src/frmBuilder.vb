@@ -502,6 +502,7 @@ Public Class frmBuilder
 
     Private Sub mnuShowBoundaries_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShowBoundaries.Click
         ShowPaths = Not ShowPaths
+        fmvMap.RedrawMap()
     End Sub
 
     Private Sub mnuShowLabels_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShowLabels.Click
