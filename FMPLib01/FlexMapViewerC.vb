@@ -83,14 +83,17 @@ Public Class FlexMapViewerC
     End Property
 
     ''' <summary>
-    ''' Setting False drops the selected bridge.
+    ''' Setting False drops the selected bridge and redraws the map without its highlight.
     ''' </summary>
     Public Property BridgeSelected() As Boolean
         Get
             Return SelectedBridge IsNot Nothing
         End Get
         Set(ByVal value As Boolean)
-            If Not value Then SelectedBridge = Nothing
+            If Not value Then
+                SelectedBridge = Nothing
+                RedrawMap()
+            End If
         End Set
     End Property
 

@@ -707,6 +707,7 @@ Public Class frmBuilder
 
     Private Sub feeFeatureProperties_RemoveFeature(ByRef feat As Feature) Handles feeFeatureProperties.RemoveFeature
         fmvMap.FMPData.Features.Remove(feat)
+        fmvMap.RedrawMap()
         PopFeatureProperties()
     End Sub
 
@@ -1107,12 +1108,14 @@ Public Class frmBuilder
                 fmvMap.DeleteSelectedPath()
             Case DrawingMode.DrawLabel
                 fmvMap.DeleteSelectedLabel()
+                ListLabels()
             Case DrawingMode.DrawRoad
                 fmvMap.DeleteSelectedRoad()
             Case DrawingMode.DrawMajorRoad
                 fmvMap.DeleteSelectedRoad()
             Case DrawingMode.DrawTemporaryBridge, DrawingMode.DrawSmallBridge, DrawingMode.DrawBridge, DrawingMode.DrawHeavyBridge
                 fmvMap.DeleteSelectedBridge()
+                ListBridges()
         End Select
 
     End Sub

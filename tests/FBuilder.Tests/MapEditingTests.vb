@@ -24,22 +24,11 @@ Public Class MapEditingTests
         Return CType(builder.fmvMap.FMPData.Features(1), Feature)
     End Function
 
-    Private Shared Sub DrawWaterSquare(ByVal builder As frmBuilder, ByVal x As Integer, ByVal y As Integer, ByVal size As Integer)
-        builder.feeFeatureProperties.lstFeatures.SelectedIndex = 1
-        ClickTool(builder, "Draw")
-        ClickMap(builder, x, y)
-        ClickMap(builder, x + size, y)
-        ClickMap(builder, x + size, y + size)
-        ClickMap(builder, x, y + size)
-        ClickTool(builder, "Close")
-        ClickTool(builder, "Draw")
-    End Sub
-
     <Fact>
     Public Sub ClosingADrawnShapeAddsItToTheFeatureWithItsTexture()
         RunBuilder(Sub(builder)
                 AddWater(builder)
-                DrawWaterSquare(builder, 20, 20, 80)
+                DrawFeatureSquare(builder, 20, 20, 80)
                 Assert.Equal(1, Water(builder).graphPaths.Count)
                 Assert.Equal(Color.Blue.ToArgb(), builder.fmvMap.MapBitmap.GetPixel(60, 50).ToArgb())
                 Assert.Equal(Color.Red.ToArgb(), builder.fmvMap.MapBitmap.GetPixel(150, 120).ToArgb())
@@ -114,6 +103,7 @@ Public Class MapEditingTests
                 Assert.Equal(3, bridges.Count)
                 Assert.DoesNotContain("SmallBridge", From b As FlexMapData.Bridge In bridges Select b.name)
                 Assert.Equal(3, builder.lstBridges.Items.Count)
+                Assert.Equal(Color.Red.ToArgb(), CType(builder.picFullMap.BackgroundImage, Bitmap).GetPixel(70, 70).ToArgb())
             End Sub)
     End Sub
 
@@ -174,7 +164,7 @@ Public Class MapEditingTests
     Public Sub SelectThenDelRemovesTheItemOfEachKind()
         RunBuilder(Sub(builder)
                 AddWater(builder)
-                DrawWaterSquare(builder, 20, 20, 40)
+                DrawFeatureSquare(builder, 20, 20, 40)
                 Dim map As FlexMapData = builder.fmvMap.FMPData
                 ClickTool(builder, "Draw")
                 ClickTool(builder, "Label")
@@ -200,7 +190,7 @@ Public Class MapEditingTests
                 ClickTool(builder, "Label")
                 ClickMap(builder, 102, 31)
                 ClickTool(builder, "Del")
-                Assert.Equal(0, map.Labels.Count)
+                Assert.Equal({0, 0}, {map.Labels.Count, builder.lstLabels.Items.Count})
 
                 ClickTool(builder, "Road")
                 ClickMap(builder, 190, 121)
@@ -213,7 +203,7 @@ Public Class MapEditingTests
                     ClickTool(builder, tools(i))
                     ClickMap(builder, 21 + i * 40, 91)
                     ClickTool(builder, "Del")
-                    Assert.Equal(i, map.Bridges.Count)
+                    Assert.Equal({i, i}, {map.Bridges.Count, builder.lstBridges.Items.Count})
                 Next
             End Sub)
     End Sub
@@ -222,7 +212,7 @@ Public Class MapEditingTests
     Public Sub MoveVertexDragsTheNearestCornerWithinRange()
         RunBuilder(Sub(builder)
                 AddWater(builder)
-                DrawWaterSquare(builder, 20, 20, 10)
+                DrawFeatureSquare(builder, 20, 20, 10)
                 ClickTool(builder, "Select")
                 ClickMap(builder, 25, 25)
                 ClickTool(builder, "M Vertex")

@@ -229,10 +229,16 @@ Public Class MapJobsTests
                 list.btnLoadTexture.PerformClick()
                 Assert.Equal(Color.Lime.ToArgb(), CType(marsh.texture, Bitmap).GetPixel(2, 2).ToArgb())
 
+                DrawFeatureSquare(builder, 20, 20, 40)
+                Assert.Equal(Color.Lime.ToArgb(), CType(builder.picFullMap.BackgroundImage, Bitmap).GetPixel(40, 40).ToArgb())
                 list.lstFeatures.SelectedIndex = 1
                 list.btnRemoveFeature.PerformClick()
                 Assert.Equal(1, builder.fmvMap.FMPData.Features.Count)
                 Assert.Equal(1, list.lstFeatures.Items.Count)
+                ' The map picture and the overview no longer show the removed feature's area.
+                For Each shown As Image In {builder.picFullMap.BackgroundImage, builder.picOverviewMap.BackgroundImage}
+                    Assert.Equal(Color.Red.ToArgb(), CType(shown, Bitmap).GetPixel(40, 40).ToArgb())
+                Next
             End Sub)
     End Sub
 

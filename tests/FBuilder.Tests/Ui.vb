@@ -152,6 +152,20 @@ Friend Module Ui
         Raise(builder.picFullMap, "OnMouseUp", e)
     End Sub
 
+    ''' <summary>
+    ''' Draws a closed square for the second feature in the feature list, from (x, y) on the map picture.
+    ''' </summary>
+    Sub DrawFeatureSquare(ByVal builder As frmBuilder, ByVal x As Integer, ByVal y As Integer, ByVal size As Integer)
+        builder.feeFeatureProperties.lstFeatures.SelectedIndex = 1
+        ClickTool(builder, "Draw")
+        ClickMap(builder, x, y)
+        ClickMap(builder, x + size, y)
+        ClickMap(builder, x + size, y + size)
+        ClickMap(builder, x, y + size)
+        ClickTool(builder, "Close")
+        ClickTool(builder, "Draw")
+    End Sub
+
     Sub Raise(ByVal target As Object, ByVal onMethod As String, ByVal e As EventArgs)
         Invoke(target, onMethod, e)
     End Sub
