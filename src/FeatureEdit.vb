@@ -79,12 +79,16 @@ Partial Public Class FeatureEdit
     End Sub
 
     Private Sub btnLoadTexture_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoadTexture.Click
+        ' The texture goes to the feature selected in the list.
+        If Me.lstFeatures.SelectedItem Is Nothing Then Exit Sub
         Dim ofd As New OpenFileDialog
         ofd.Filter = "pictures | *.bmp; *.gif; *.jpg"
         ofd.ShowDialog()
         Try
             'load picture and set it as the texture
-            Me.picTexture.Image = Image.FromFile(ofd.FileName)
+            Using img As Image = Image.FromFile(ofd.FileName)
+                Me.picTexture.Image = New Bitmap(img)
+            End Using
             Dim feat As FMPLib01.Feature = CType(Me.lstFeatures.SelectedItem, FMPLib01.Feature)
             feat.texture = CType(Me.picTexture.Image, Bitmap)
             RaiseEvent TextureInvalidated()

@@ -106,15 +106,17 @@ Public Class FlexMapViewerFB
         If m_pathSelected Then
             g.SmoothingMode = SmoothingMode.AntiAlias
             Dim pe As Pen = New Pen(Color.Blue)
+            Dim br As New SolidBrush(Color.FromArgb(100, 100, 100, 200))
 
             ' A semi-transparent blue fill marks a selected path. In vertex editing the fill turns
             ' red and each point gets a yellow marker.
             If Not m_vertexEditing Then
-                g.FillPath(New SolidBrush(Color.FromArgb(100, 100, 100, 200)), m_selectedPath)
+                g.FillPath(br, m_selectedPath)
                 g.DrawPath(pe, m_selectedPath)
             Else
                 pe.Color = Color.DarkRed
-                g.FillPath(New SolidBrush(Color.FromArgb(100, 200, 100, 100)), m_selectedPath)
+                br.Color = Color.FromArgb(100, 200, 100, 100)
+                g.FillPath(br, m_selectedPath)
                 g.DrawPath(pe, m_selectedPath)
                 Dim pt As PointF
                 For Each pt In m_selectedPath.PathPoints
@@ -131,6 +133,7 @@ Public Class FlexMapViewerFB
             End If
 
             pe.Dispose()
+            br.Dispose()
             g.SmoothingMode = SmoothingMode.Default
         End If
     End Sub
@@ -264,7 +267,9 @@ Public Class FlexMapViewerFB
 
             End If
             ' Each structure is drawn as a 20 by 20 square centred on its location.
-            g.FillRectangle(New SolidBrush(clr), New Rectangle(t2s.XLocation - 10, t2s.YLocation - 10, 20, 20))
+            Dim br As New SolidBrush(clr)
+            g.FillRectangle(br, New Rectangle(t2s.XLocation - 10, t2s.YLocation - 10, 20, 20))
+            br.Dispose()
         Next
     End Sub
 
@@ -291,6 +296,9 @@ Public Class FlexMapViewerFB
             picDisplay.Top += MousePosition.Y - oldMousePos.Y
         End If
 
+        ' Same offset conversion as mouse down, so listeners get map coordinates.
+        oldLocation.X = e.X - OffSetX
+        oldLocation.Y = e.Y - OffSetY
         Dim mouseArgs As New System.Windows.Forms.MouseEventArgs(e.Button, e.Clicks, oldLocation.X, oldLocation.Y, e.Delta)
 
         ' This is updated on every move, even with no button held, so a drag starts from the
@@ -523,6 +531,8 @@ Public Class FlexMapViewerFB
                 displayG.Invalidate(reg3)
                 DrawFeaturePath(gVertexEditing, gp2, Color.White, Color.White, VertexSize)
                 gVertexEditing.Dispose()
+                gp2.Dispose()
+                reg3.Dispose()
             End If
 
             gp.Dispose()
@@ -554,6 +564,7 @@ Public Class FlexMapViewerFB
                 gVertexEditing = displayG.CreateGraphics
                 gVertexEditing.DrawEllipse(Pens.Black, New Rectangle(DistancePointStart.X, DistancePointStart.Y, 30, 30))
                 DrawSimpleLine(gVertexEditing, DistancePointStart, DistancePointEnd, Color.White, 2)
+                gVertexEditing.Dispose()
             End If
 
             gp.Dispose()
@@ -917,13 +928,14 @@ Public Class FlexMapViewerFB
             For pathIndex = 0 To feature.graphPaths.Count - 1 Step +1
 
                 Dim gpRegion As New Region
-                Dim gp As New Drawing2D.GraphicsPath
+                Dim gp As Drawing2D.GraphicsPath
                 gp = feature.graphPaths.Item(pathIndex)
                 ' A new Region is unbounded, so intersecting it with the path leaves only the
                 ' path's interior for the hit test.
                 gpRegion.Intersect(gp)
 
                 If gpRegion.IsVisible(e.X, e.Y) Then
+                    gpRegion.Dispose()
                     m_selectedPath = gp
                     m_pathSelected = True
                     m_selectedFeature = feature
@@ -931,6 +943,7 @@ Public Class FlexMapViewerFB
                     Exit For
 
                 End If
+                gpRegion.Dispose()
             Next
 
             If m_pathSelected Then Exit For

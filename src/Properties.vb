@@ -171,7 +171,10 @@ Public Class Properties
         fLoad.Filter = "pictures | *.bmp; *.gif; *.jpg"
         fLoad.ShowDialog()
         Try
-            picTexture.Image = Image.FromFile(fLoad.FileName)
+            ' A copy of the picture leaves the file free.
+            Using img As Image = Image.FromFile(fLoad.FileName)
+                picTexture.Image = New Bitmap(img)
+            End Using
             newFeature.texture = picTexture.Image
         Catch
             If fLoad.FileName = "" Then Exit Sub

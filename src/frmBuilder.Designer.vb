@@ -488,7 +488,7 @@ Partial Public Class frmBuilder
         'mnuExit
         '
         Me.mnuExit.Index = 8
-        Me.mnuExit.Shortcut = System.Windows.Forms.Shortcut.CtrlX
+        Me.mnuExit.Shortcut = System.Windows.Forms.Shortcut.CtrlQ
         Me.mnuExit.Text = "E&xit"
         '
         'mnuEdit

@@ -90,7 +90,8 @@ Public Class frmBuilder
                     tlbMain.Buttons(8).Enabled = True
                     tlbMain.Buttons(7).Enabled = False
                     tlbMain.Buttons(10).Enabled = True
-                    tlbMain.Buttons(22).Enabled = True
+                    ' Scale works on the map, so it stays off until there is one.
+                    tlbMain.Buttons(22).Enabled = fmpMap IsNot Nothing
                     tlbMain.Buttons(13).Enabled = True
                 Case PointerMode.SelectMode
                     tlbMain.Buttons(9).Enabled = False
@@ -257,7 +258,7 @@ Public Class frmBuilder
             fmvMap.RedrawMap()
             Me.ActiveMode = PointerMode.DrawMode
         Catch ex As Exception
-
+            modUnexpectedExceptionHandler.HandleException(c_Module, ex)
         End Try
     End Sub
 
@@ -330,6 +331,8 @@ Public Class frmBuilder
 
                 DrawVertex(g, pnt, vertexSize, vertexColor)
             Next
+            linePen.Dispose()
+            g2Path.Dispose()
             g.Dispose()
         Catch ex As ArgumentException
 
@@ -345,6 +348,7 @@ Public Class frmBuilder
         ' The square is centered on the point. With size 3 at (10, 10) it spans 8.5 to 11.5 on
         ' both axes.
         g.DrawRectangle(coloredPen, CSng(pnt.X - (vertexSize / 2)), CSng(pnt.Y - (vertexSize / 2)), CSng(vertexSize), CSng(vertexSize))
+        coloredPen.Dispose()
     End Sub
 
 #End Region
@@ -538,6 +542,8 @@ Public Class frmBuilder
         End If
     End Sub
     Private Sub mnuZoomOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuZoomOut.Click
+        ' Zoom stops at one step, 0.25; a factor of 0 would leave no picture to draw.
+        If ZoomFactor <= zoomStep Then Exit Sub
         ' The offset is divided by the old factor before it changes, which pulls the view back
         ' toward the origin as the picture shrinks.
         picFullMap.Left /= ZoomFactor
@@ -572,9 +578,9 @@ Public Class frmBuilder
             ' The map file is written before the picture. If the PNG save fails, the .fmp has
             ' already been saved.
             fmvMap.FMPData.SaveMap((filename))
-            ' The PNG takes the same name as the map, with .fmp replaced by .png, and is written
-            ' in the same folder.
-            filename = filename.Replace(".fmp", ".png")
+            ' The PNG takes the same name as the map, with its extension replaced by .png, and is
+            ' written in the same folder.
+            filename = IO.Path.ChangeExtension(filename, ".png")
             fmvMap.MapBitmap.Save((filename), Imaging.ImageFormat.Png)
         Catch ex As Exception
             modUnexpectedExceptionHandler.HandleException(c_Module, ex)
@@ -584,15 +590,15 @@ Public Class frmBuilder
     Private Sub NewMap()
 
         Dim newmapdialog As New frmNewMap
-        ' The viewer is given a new blank Type2 map before the dialog opens. fmpMap points at it
-        ' even if the dialog is cancelled.
-        Me.fmvMap.FMPData = Nothing
-        fmvMap.FMPData = New Type2FlexMapData
-        fmvMap.FMPData.unitName = "mi."
-        newmapdialog.ShowForm(Me.fmvMap.FMPData)
+        ' The dialog fills a new blank Type2 map. The viewer and fmpMap take it only when the
+        ' dialog is not cancelled, so Cancel keeps the current map.
+        Dim newFMP As New Type2FlexMapData
+        newFMP.unitName = "mi."
+        newmapdialog.ShowForm(newFMP)
 
-        Me.fmpMap = Me.fmvMap.FMPData
         If Not newmapdialog.CancelAction Then
+            Me.fmvMap.FMPData = newFMP
+            Me.fmpMap = Me.fmvMap.FMPData
             Me.PopFeatureProperties()
             Me.PopMapProperties()
             fmvMap.RedrawMap()
@@ -642,6 +648,8 @@ Public Class frmBuilder
                 End If
 
             Catch ex As Exception
+                ' A file that fails to load leaves the map that was open.
+                Me.fmvMap.FMPData = fmpMap
                 modUnexpectedExceptionHandler.HandleException(c_Module, ex)
             End Try
         End If
@@ -903,6 +911,8 @@ Public Class frmBuilder
         g.DrawImage(mapbitmap, 0, 0)
         picFullMap.Width = mapbitmap.Width * ZoomFactor
         picFullMap.Height = mapbitmap.Height * ZoomFactor
+        ' The picture it replaces is released.
+        If picFullMap.BackgroundImage IsNot Nothing Then picFullMap.BackgroundImage.Dispose()
         picFullMap.BackgroundImage = newbmp
         g.Dispose()
     End Sub
@@ -1069,7 +1079,7 @@ Public Class frmBuilder
                 DeleteSelected()
                 tlbMain.Buttons(7).Enabled = False
             Case "btnwiden"
-                Widen()
+                If Not pathComplete Then Widen()
             Case "btncloseshape"
                 If Not pathComplete Then ClosePath()
 
@@ -1217,7 +1227,7 @@ Public Class frmBuilder
         End If
         ' Assigning Text here raises TextChanged again. The second pass stops because the value is
         ' then numeric and within the maximum.
-        If (Not fmvMap.FMPData Is Nothing) AndAlso (CShort(txtMapHeight.Text) > fmvMap.FMPData.MaxMapDimensions) Then
+        If (Not fmvMap.FMPData Is Nothing) AndAlso (CDbl(txtMapHeight.Text) > fmvMap.FMPData.MaxMapDimensions) Then
             txtMapHeight.Text = CStr(fmvMap.FMPData.MaxMapDimensions)
         End If
     End Sub
@@ -1228,7 +1238,7 @@ Public Class frmBuilder
             Me.txtMapWidth.Text = ""
             Exit Sub
         End If
-        If (Not fmvMap.FMPData Is Nothing) AndAlso (CShort(Me.txtMapWidth.Text) > fmvMap.FMPData.MaxMapDimensions) Then
+        If (Not fmvMap.FMPData Is Nothing) AndAlso (CDbl(Me.txtMapWidth.Text) > fmvMap.FMPData.MaxMapDimensions) Then
             Me.txtMapWidth.Text = CStr(fmvMap.FMPData.MaxMapDimensions)
         End If
     End Sub
@@ -1346,7 +1356,8 @@ Public Class frmBuilder
         Dim mapProportion As Single = CSng(bmp.Width / bmp.Height)
 
         ' The thumbnail is the full size of the map. The Zoom layout then scales it to fit the
-        ' overview box with its aspect ratio kept.
+        ' overview box with its aspect ratio kept. The thumbnail it replaces is released.
+        If Me.picOverviewMap.BackgroundImage IsNot Nothing Then Me.picOverviewMap.BackgroundImage.Dispose()
         Me.picOverviewMap.BackgroundImage = bmp.GetThumbnailImage(bmp.Width, bmp.Height, o, Nothing)
         Me.picOverviewMap.BackgroundImageLayout = ImageLayout.Zoom
 
@@ -1375,16 +1386,16 @@ Public Class frmBuilder
         Try
 
             Dim dlgPath As New FolderBrowserDialog
-            dlgPath.ShowDialog()
+            If dlgPath.ShowDialog() <> DialogResult.OK Then Exit Sub
             Dim curFeature As Feature
             ' Each texture is saved as the feature name plus .bmp, so features with the same name
-            ' overwrite one another. The first error silently ends the export, and files already
-            ' written stay.
+            ' overwrite one another. The first error ends the export with a message, and files
+            ' already written stay.
             For Each curFeature In fmvMap.FMPData.Features
                 curFeature.texture.Save(IO.Path.Combine(dlgPath.SelectedPath, curFeature.featureName & ".bmp"), Imaging.ImageFormat.Bmp)
             Next
         Catch ex As Exception
-
+            modUnexpectedExceptionHandler.HandleException(c_Module, ex)
         End Try
 
     End Sub

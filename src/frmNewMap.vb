@@ -42,8 +42,8 @@ Public Class frmNewMap
     End Sub
 
     Private Sub PopulateProperties()
-        ' Non-numeric text or a value beyond 32767 throws here, before the name is set and before
-        ' the dialog hides.
+        ' Non-numeric text or a value beyond 32767 throws here, before the name is set; btnOK_Click
+        ' then keeps the dialog open.
         ptrFMP.Height = CType(txtHeight.Text, Short)
         ptrFMP.Width = CType(txtWidth.Text, Short)
         ptrFMP.MapName = txtName.Text
@@ -54,7 +54,12 @@ Public Class frmNewMap
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        PopulateProperties()
+        Try
+            PopulateProperties()
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+            MsgBox("The width and height must be numbers no larger than 32767.", MsgBoxStyle.Exclamation, "Map Size")
+            Exit Sub
+        End Try
         Me.Close()
     End Sub
 End Class

@@ -15,6 +15,7 @@ Public Class frmStringEntry
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        Me.Title = title
 
     End Sub
 

@@ -52,6 +52,10 @@ Public Class MapEditingTests
                                            w.btnOK.PerformClick()
                                        End Sub)
                 ClickTool(builder, "Widen")
+                ' With no line being drawn, Widen again adds nothing.
+                WhenShown(Of frmWidth)(Sub(w) w.btnOK.PerformClick())
+                ClickTool(builder, "Widen")
+                Assert.Equal(1, Water(builder).graphPaths.Count)
                 Dim band As RectangleF = CType(Water(builder).graphPaths(0), GraphicsPath).GetBounds()
                 Assert.InRange(band.Top, 44, 46)
                 Assert.InRange(band.Bottom, 54, 56)
@@ -113,7 +117,9 @@ Public Class MapEditingTests
                 AddWater(builder)
                 ClickTool(builder, "Draw")
                 ClickTool(builder, "Label")
+                Dim title As String = Nothing
                 WhenShown(Of frmStringEntry)(Sub(entry)
+                                                 title = entry.lblTitle.Text
                                                  entry.txtString.Text = "Ford"
                                                  entry.LabelForeColor = Color.Navy
                                                  entry.LabelBackColor = Color.Yellow
@@ -123,6 +129,7 @@ Public Class MapEditingTests
                 WhenShown(Of frmStringEntry)(Sub(entry) entry.btnCancel.PerformClick())
                 ClickMap(builder, 120, 60)
 
+                Assert.Equal("Enter label text", title)
                 Assert.Equal(1, builder.fmvMap.FMPData.Labels.Count)
                 Dim lb As FlexMapData.MapLabel = CType(builder.fmvMap.FMPData.Labels(0), FlexMapData.MapLabel)
                 Assert.Equal({"Ford", "50", "60"}, {lb.text, CStr(lb.x), CStr(lb.y)})
@@ -236,6 +243,12 @@ Public Class MapEditingTests
     Public Sub ClicksOnTheZoomedPictureReachTheMapAtItsOwnScale()
         RunBuilder(Sub(builder)
                 AddWater(builder)
+                ' The pictures that a redraw replaces are released.
+                Dim shown() As Image = {builder.picFullMap.BackgroundImage, builder.picOverviewMap.BackgroundImage}
+                builder.fmvMap.RedrawMap()
+                For Each old As Image In shown
+                    Assert.Throws(Of ArgumentException)(Function() old.Width)
+                Next
                 builder.mnuZoomIn.PerformClick()
                 builder.mnuZoomIn.PerformClick()
                 Assert.Equal(New Size(300, 225), builder.picFullMap.Size)
@@ -250,6 +263,11 @@ Public Class MapEditingTests
 
                 builder.mnuZoomNormal.PerformClick()
                 Assert.Equal(New Size(200, 150), builder.picFullMap.Size)
+                ' Zoom Out stops at a quarter.
+                For i As Integer = 1 To 4
+                    builder.mnuZoomOut.PerformClick()
+                Next
+                Assert.Equal(New Size(50, 38), builder.picFullMap.Size)
             End Sub)
     End Sub
 

@@ -97,12 +97,14 @@ Public Class MapJobsTests
                 End If
                 FillMap(saved)
                 builder.fmvMap.RedrawMap()
-                Dim file As String = TempPath("valley" & type2.ToString() & ".fmp")
+                ' The Type 1 map is saved with the extension typed in capitals.
+                Dim file As String = TempPath(If(type2, "valley.fmp", "older.FMP"))
                 IO.File.Delete(file)
+                IO.File.Delete(IO.Path.ChangeExtension(file, ".png"))
 
                 AnswerFileDialog("Save As", file)
                 ClickTool(builder, "Save")
-                Assert.True(IO.File.Exists(file.Replace(".fmp", ".png")))
+                Assert.True(IO.File.Exists(IO.Path.ChangeExtension(file, ".png")))
                 AnswerFileDialog("Open", file)
                 ClickTool(builder, "Open")
 
@@ -149,6 +151,8 @@ Public Class MapJobsTests
     <Fact>
     Public Sub OpeningAFileThatIsNotAMapShowsAndLogsTheError()
         RunBuilder(Sub(builder)
+                NewMap(builder, 100, 100, Color.Red)
+                Dim map As FlexMapData = builder.fmvMap.FMPData
                 Dim log As String = TempPath("CBuilder.log")
                 Dim notAMap As String = TempPath("picture.fmp")
                 IO.File.Delete(log)
@@ -166,6 +170,8 @@ Public Class MapJobsTests
                     Assert.True(shown)
                     Assert.Contains("Module: frmBuilder" & vbCrLf & "Method: ", IO.File.ReadAllText(log))
                     Assert.Contains("Stack: ", IO.File.ReadAllText(log))
+                    ' The map that was open stays.
+                    Assert.Same(map, builder.fmvMap.FMPData)
                 Finally
                     g_ExceptionLogFileName = logBefore
                 End Try
@@ -330,9 +336,17 @@ Public Class MapJobsTests
                 builder.tabFunctions.SelectedTab = builder.tabMapProperties
                 builder.txtMapWidth.Text = "9000"
                 Assert.Equal(CStr(map.MaxMapDimensions), builder.txtMapWidth.Text)
+                ' A size past what a Short holds is clamped the same way.
+                builder.txtMapWidth.Text = "40000"
+                builder.txtMapHeight.Text = "40000"
+                Assert.Equal({CStr(map.MaxMapDimensions), CStr(map.MaxMapDimensions)}, {builder.txtMapWidth.Text, builder.txtMapHeight.Text})
                 builder.txtMapWidth.Text = "400"
                 builder.txtMapHeight.Text = "250"
                 builder.txtMapName.Text = "Plain"
+                ' Ctrl+X in a box is left to the box: it does not close the builder.
+                Dim key As New Message()
+                Invoke(builder, "ProcessCmdKey", key, Keys.Control Or Keys.X)
+                Assert.False(builder.IsDisposed)
                 builder.btnSetMapProperties.PerformClick()
 
                 Assert.Equal("Plain", map.MapName)

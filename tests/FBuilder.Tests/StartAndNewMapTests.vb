@@ -15,6 +15,9 @@ Public Class StartAndNewMapTests
                     Next
                     Assert.Equal(New String() {"New", "Open", "Save", "Draw", "Select"}, enabled.ToArray())
                     Assert.Null(builder.fmvMap.FMPData)
+                    ' Scale works on a map, so Draw leaves it off while there is none.
+                    ClickTool(builder, "Draw")
+                    Assert.False(builder.tlbMain.Buttons(22).Enabled)
                 Finally
                     builder.Dispose()
                 End Try
@@ -44,6 +47,21 @@ Public Class StartAndNewMapTests
                                 props.btnOK.PerformClick()
                             End Sub)
                         dialog.btnCreateBaseFeature.PerformClick()
+                        ' A size that is not a Short is refused with a message, and the dialog stays open.
+                        Dim sizeRefusals As Integer = 0
+                        For Each badSize As String() In {New String() {"abc", "200"}, New String() {"200", "40000"}}
+                            dialog.txtHeight.Text = badSize(0)
+                            dialog.txtWidth.Text = badSize(1)
+                            WhenShown(Of Form)(Sub(box)
+                                                   sizeRefusals += 1
+                                                   box.Close()
+                                               End Sub, "Map Size")
+                            dialog.btnOK.PerformClick()
+                            Assert.True(dialog.Visible)
+                        Next
+                        Assert.Equal(2, sizeRefusals)
+                        dialog.txtWidth.Text = "300"
+                        dialog.txtHeight.Text = "200"
                         dialog.btnOK.PerformClick()
                     End Sub)
                 ClickTool(builder, "New")
@@ -57,6 +75,13 @@ Public Class StartAndNewMapTests
                 Assert.Equal("Grass", builder.feeFeatureProperties.lstFeatures.Items(0).ToString())
                 Assert.Equal("Ridge", builder.txtMapName.Text)
                 Assert.Equal("300", builder.txtMapWidth.Text)
+
+                ' Cancel keeps the map that is open.
+                Dim map As FlexMapData = builder.fmvMap.FMPData
+                WhenShown(Of frmNewMap)(Sub(dialog) dialog.btnCancel.PerformClick())
+                ClickTool(builder, "New")
+                Assert.Same(map, builder.fmvMap.FMPData)
+                Assert.Same(map, GetField(builder, "fmpMap"))
             End Sub)
     End Sub
 
