@@ -5,7 +5,7 @@
 
 #Region " Enumeratios "
 ''' <summary>
-''' Contains enumerations for toolbar buttons.
+''' The positions of frmBuilder's toolbar buttons in tlbMain.Buttons.
 ''' </summary>
 Friend Enum ToolbarButtons
     ''' <summary>
@@ -20,8 +20,8 @@ Friend Enum ToolbarButtons
     btnSelect
     btnVertex
     btnDelete
-    btnWiden
     btnClose
+    btnWiden
     btnUndo
     sprSeperator2
     btnDrawFeature

@@ -78,32 +78,27 @@ Public Class frmBuilder
                 Case PointerMode.DrawMode
                     fmvMap.DeselectPath()
                     fmvMap.RedrawMap()
-                    ' The indexes are positions in tlbMain.Buttons, set by the AddRange order in
-                    ' InitializeComponent, separators included: 4 Draw, 5 Select, 6 Move Vertex, 7
-                    ' Delete, 8 Close, 9 Widen, 10 Undo, 12 Feature, 13 Building, 14 Road, 15
-                    ' Major Road, 16 to 19 the four bridges, 20 Label, 22 Scale. Inserting or
-                    ' reordering a button shifts every index used in this form.
-                    tlbMain.Buttons(5).Pushed = False
-                    tlbMain.Buttons(6).Pushed = False
-                    tlbMain.Buttons(6).Enabled = False
-                    tlbMain.Buttons(9).Enabled = True
-                    tlbMain.Buttons(8).Enabled = True
-                    tlbMain.Buttons(7).Enabled = False
-                    tlbMain.Buttons(10).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnSelect).Pushed = False
+                    tlbMain.Buttons(ToolbarButtons.btnVertex).Pushed = False
+                    tlbMain.Buttons(ToolbarButtons.btnVertex).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnWiden).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnClose).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnUndo).Enabled = True
                     ' Scale works on the map, so it stays off until there is one.
-                    tlbMain.Buttons(22).Enabled = fmpMap IsNot Nothing
-                    tlbMain.Buttons(13).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDistance).Enabled = fmpMap IsNot Nothing
+                    tlbMain.Buttons(ToolbarButtons.btnDrawBuilding).Enabled = True
                 Case PointerMode.SelectMode
-                    tlbMain.Buttons(9).Enabled = False
-                    tlbMain.Buttons(8).Enabled = False
-                    tlbMain.Buttons(10).Enabled = False
-                    tlbMain.Buttons(12).Enabled = True
-                    tlbMain.Buttons(20).Enabled = True
-                    tlbMain.Buttons(14).Enabled = True
-                    tlbMain.Buttons(16).Enabled = True
-                    tlbMain.Buttons(13).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnWiden).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnClose).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnUndo).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnDrawFeature).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnLabel).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnRoad).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnTBridge).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDrawBuilding).Enabled = True
                 Case PointerMode.EditVertex
-                    tlbMain.Buttons(7).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = False
                 Case PointerMode.NoMode
                     For Each T As ToolBarButton In tlbMain.Buttons
                         T.Enabled = False
@@ -111,13 +106,13 @@ Public Class frmBuilder
                     If fmvMap.PathSelected Then
                         fmvMap.DeselectPath()
                     End If
-                    tlbMain.Buttons(0).Enabled = True
-                    tlbMain.Buttons(2).Enabled = True
-                    tlbMain.Buttons(1).Enabled = True
-                    tlbMain.Buttons(4).Enabled = True
-                    tlbMain.Buttons(5).Enabled = True
-                    tlbMain.Buttons(6).Enabled = False
-                    tlbMain.Buttons(13).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnNew).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnSave).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnOpen).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDraw).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnSelect).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnVertex).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnDrawBuilding).Enabled = False
                     fmvMap.RedrawMap()
                 Case PointerMode.DistanceDraw
             End Select
@@ -135,63 +130,63 @@ Public Class frmBuilder
             roadPoint = Nothing
             ' Every drawing-type button is released first and exactly one is pushed again below,
             ' so the group behaves like a set of radio buttons.
-            tlbMain.Buttons(12).Pushed = False
-            tlbMain.Buttons(16).Pushed = False
-            tlbMain.Buttons(17).Pushed = False
-            tlbMain.Buttons(18).Pushed = False
-            tlbMain.Buttons(19).Pushed = False
-            tlbMain.Buttons(20).Pushed = False
-            tlbMain.Buttons(14).Pushed = False
-            tlbMain.Buttons(15).Pushed = False
-            tlbMain.Buttons(13).Pushed = False
+            tlbMain.Buttons(ToolbarButtons.btnDrawFeature).Pushed = False
+            tlbMain.Buttons(ToolbarButtons.btnTBridge).Pushed = False
+            tlbMain.Buttons(ToolbarButtons.btnSBridge).Pushed = False
+            tlbMain.Buttons(ToolbarButtons.btnBridge).Pushed = False
+            tlbMain.Buttons(ToolbarButtons.btnHBridge).Pushed = False
+            tlbMain.Buttons(ToolbarButtons.btnLabel).Pushed = False
+            tlbMain.Buttons(ToolbarButtons.btnRoad).Pushed = False
+            tlbMain.Buttons(ToolbarButtons.btnMajorRoad).Pushed = False
+            tlbMain.Buttons(ToolbarButtons.btnDrawBuilding).Pushed = False
 
-            tlbMain.Buttons(12).Enabled = True
-            tlbMain.Buttons(16).Enabled = True
-            tlbMain.Buttons(17).Enabled = True
-            tlbMain.Buttons(18).Enabled = True
-            tlbMain.Buttons(19).Enabled = True
-            tlbMain.Buttons(20).Enabled = True
-            tlbMain.Buttons(14).Enabled = True
-            tlbMain.Buttons(15).Enabled = True
+            tlbMain.Buttons(ToolbarButtons.btnDrawFeature).Enabled = True
+            tlbMain.Buttons(ToolbarButtons.btnTBridge).Enabled = True
+            tlbMain.Buttons(ToolbarButtons.btnSBridge).Enabled = True
+            tlbMain.Buttons(ToolbarButtons.btnBridge).Enabled = True
+            tlbMain.Buttons(ToolbarButtons.btnHBridge).Enabled = True
+            tlbMain.Buttons(ToolbarButtons.btnLabel).Enabled = True
+            tlbMain.Buttons(ToolbarButtons.btnRoad).Enabled = True
+            tlbMain.Buttons(ToolbarButtons.btnMajorRoad).Enabled = True
 
             ' A change of drawing type drops any current selection of road, bridge or path, so
             ' Move Vertex stays off until something is selected again.
-            tlbMain.Buttons(6).Enabled = False
+            tlbMain.Buttons(ToolbarButtons.btnVertex).Enabled = False
             fmvMap.SelectedRoad = Nothing
             fmvMap.SelectedBridge = Nothing
             fmvMap.DeselectPath()
             fmvMap.SelectedRoad = Nothing
             Select Case m_drawMode
                 Case DrawingMode.NoMode
-                    tlbMain.Buttons(12).Enabled = False
-                    tlbMain.Buttons(16).Enabled = False
-                    tlbMain.Buttons(17).Enabled = False
-                    tlbMain.Buttons(18).Enabled = False
-                    tlbMain.Buttons(19).Enabled = False
-                    tlbMain.Buttons(20).Enabled = False
-                    tlbMain.Buttons(22).Enabled = False
-                    tlbMain.Buttons(14).Enabled = False
-                    tlbMain.Buttons(15).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnDrawFeature).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnTBridge).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnSBridge).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnBridge).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnHBridge).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnLabel).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnDistance).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnRoad).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnMajorRoad).Enabled = False
                 Case DrawingMode.DrawFeature
-                    tlbMain.Buttons(12).Pushed = True
+                    tlbMain.Buttons(ToolbarButtons.btnDrawFeature).Pushed = True
                 Case DrawingMode.DrawBuilding
-                    tlbMain.Buttons(13).Pushed = True
+                    tlbMain.Buttons(ToolbarButtons.btnDrawBuilding).Pushed = True
                 Case DrawingMode.DrawTemporaryBridge
-                    tlbMain.Buttons(16).Pushed = True
+                    tlbMain.Buttons(ToolbarButtons.btnTBridge).Pushed = True
                 Case DrawingMode.DrawSmallBridge
-                    tlbMain.Buttons(17).Pushed = True
+                    tlbMain.Buttons(ToolbarButtons.btnSBridge).Pushed = True
                 Case DrawingMode.DrawBridge
-                    tlbMain.Buttons(18).Pushed = True
+                    tlbMain.Buttons(ToolbarButtons.btnBridge).Pushed = True
                 Case DrawingMode.DrawHeavyBridge
-                    tlbMain.Buttons(19).Pushed = True
+                    tlbMain.Buttons(ToolbarButtons.btnHBridge).Pushed = True
                 Case DrawingMode.DrawLabel
-                    tlbMain.Buttons(20).Pushed = True
+                    tlbMain.Buttons(ToolbarButtons.btnLabel).Pushed = True
                 Case DrawingMode.DrawDistance
-                    tlbMain.Buttons(22).Pushed = True
+                    tlbMain.Buttons(ToolbarButtons.btnDistance).Pushed = True
                 Case DrawingMode.DrawRoad
-                    tlbMain.Buttons(14).Pushed = True
+                    tlbMain.Buttons(ToolbarButtons.btnRoad).Pushed = True
                 Case DrawingMode.DrawMajorRoad
-                    tlbMain.Buttons(15).Pushed = True
+                    tlbMain.Buttons(ToolbarButtons.btnMajorRoad).Pushed = True
             End Select
 
         End Set
@@ -440,42 +435,42 @@ Public Class frmBuilder
                 fmvMap.PathSelected = True
                 fmvMap.SelectFeaturePath(e)
                 If fmvMap.SelectedFeature IsNot Nothing Then
-                    tlbMain.Buttons(7).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = True
                 End If
             Case DrawingMode.DrawLabel
                 fmvMap.SelectLabel(e)
                 If fmvMap.SelectedLabel IsNot Nothing Then
-                    tlbMain.Buttons(7).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = True
                 End If
             Case DrawingMode.DrawRoad
                 fmvMap.SelectRoad(e)
                 If fmvMap.SelectedRoad IsNot Nothing Then
-                    tlbMain.Buttons(7).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = True
                 End If
             Case DrawingMode.DrawMajorRoad
                 fmvMap.SelectRoad(e)
                 If fmvMap.SelectedRoad IsNot Nothing Then
-                    tlbMain.Buttons(7).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = True
                 End If
             Case DrawingMode.DrawTemporaryBridge
                 fmvMap.SelectBridge(e)
                 If fmvMap.SelectedBridge IsNot Nothing Then
-                    tlbMain.Buttons(7).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = True
                 End If
             Case DrawingMode.DrawSmallBridge
                 fmvMap.SelectBridge(e)
                 If fmvMap.SelectedBridge IsNot Nothing Then
-                    tlbMain.Buttons(7).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = True
                 End If
             Case DrawingMode.DrawBridge
                 fmvMap.SelectBridge(e)
                 If fmvMap.SelectedBridge IsNot Nothing Then
-                    tlbMain.Buttons(7).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = True
                 End If
             Case DrawingMode.DrawHeavyBridge
                 fmvMap.SelectBridge(e)
                 If fmvMap.SelectedBridge IsNot Nothing Then
-                    tlbMain.Buttons(7).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = True
                 End If
 
         End Select
@@ -607,7 +602,7 @@ Public Class frmBuilder
             mnuShowScale.Enabled = True
             mnuShowGrid.Enabled = True
             mnuTopographic.Enabled = True
-            tlbMain.Buttons(22).Enabled = True
+            tlbMain.Buttons(ToolbarButtons.btnDistance).Enabled = True
             Dim t2fmpMap As Type2FlexMapData = TryCast(Me.fmpMap, Type2FlexMapData)
 
 
@@ -637,7 +632,7 @@ Public Class frmBuilder
                 mnuShowScale.Enabled = True
                 mnuShowGrid.Enabled = True
                 mnuTopographic.Enabled = True
-                tlbMain.Buttons(22).Enabled = True
+                tlbMain.Buttons(ToolbarButtons.btnDistance).Enabled = True
 
                 Me.ListBridges()
                 Me.ListLabels()
@@ -798,15 +793,15 @@ Public Class frmBuilder
             ' No Deletion While doing the Movement of vertexes
             If ActiveMode = PointerMode.EditVertex Then
                 ' No deletion while vertexes are being moved. Delete comes back in Select mode.
-                tlbMain.Buttons(7).Enabled = False
+                tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = False
             Else
                 If ActiveMode = PointerMode.SelectMode Then
-                    tlbMain.Buttons(7).Enabled = True
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = True
                 End If
 
             End If
             ' Move Vertex becomes available only once a feature path is selected.
-            tlbMain.Buttons(6).Enabled = True
+            tlbMain.Buttons(ToolbarButtons.btnVertex).Enabled = True
         Catch ex As Exception
             modUnexpectedExceptionHandler.HandleException(c_Module, ex)
         End Try
@@ -1037,11 +1032,11 @@ Public Class frmBuilder
                 ' Draw and Select exclude each other. Pushing one releases the other. ActiveMode
                 ' is set before ActiveDrawingMode because the drawing-mode setter re-enables the
                 ' drawing-type buttons that the mode setter changes.
-                If tlbMain.Buttons(4).Pushed = True Then
-                    tlbMain.Buttons(5).Pushed = False
+                If tlbMain.Buttons(ToolbarButtons.btnDraw).Pushed = True Then
+                    tlbMain.Buttons(ToolbarButtons.btnSelect).Pushed = False
                     ActiveMode = PointerMode.DrawMode
                     fmvMap.DeselectPath()
-                    tlbMain.Buttons(7).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = False
                     ActiveDrawingMode = DrawingMode.DrawFeature
                 Else
                     ActiveMode = PointerMode.NoMode
@@ -1049,14 +1044,14 @@ Public Class frmBuilder
                 End If
 
             Case "btnselect"
-                If tlbMain.Buttons(5).Pushed = True Then
-                    tlbMain.Buttons(4).Pushed = False
+                If tlbMain.Buttons(ToolbarButtons.btnSelect).Pushed = True Then
+                    tlbMain.Buttons(ToolbarButtons.btnDraw).Pushed = False
                     ActiveMode = PointerMode.SelectMode
                     ActiveDrawingMode = DrawingMode.DrawFeature
                 Else
                     fmvMap.DeselectPath()
                     Me.ActiveMode = PointerMode.NoMode
-                    tlbMain.Buttons(6).Pushed = False
+                    tlbMain.Buttons(ToolbarButtons.btnVertex).Pushed = False
 
                 End If
 
@@ -1065,10 +1060,10 @@ Public Class frmBuilder
 
                 ' By the time ButtonClick is raised the ToolBar has already flipped a toggle
                 ' button, so Pushed already holds the new state.
-                fmvMap.VertexEditing = tlbMain.Buttons(6).Pushed
+                fmvMap.VertexEditing = tlbMain.Buttons(ToolbarButtons.btnVertex).Pushed
                 If fmvMap.VertexEditing Then
                     ActiveMode = PointerMode.EditVertex
-                    tlbMain.Buttons(7).Enabled = False
+                    tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = False
                     tlbMain.Refresh()
                 Else
                     ActiveMode = PointerMode.SelectMode
@@ -1077,7 +1072,7 @@ Public Class frmBuilder
                 fmvMap.RedrawMap()
             Case "btndelete"
                 DeleteSelected()
-                tlbMain.Buttons(7).Enabled = False
+                tlbMain.Buttons(ToolbarButtons.btnDelete).Enabled = False
             Case "btnwiden"
                 If Not pathComplete Then Widen()
             Case "btncloseshape"
