@@ -28,16 +28,16 @@ Partial Public Class frmBuilder
     Friend WithEvents btnOpenMap As System.Windows.Forms.ToolBarButton
     Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuSave As System.Windows.Forms.MenuItem
-    Friend WithEvents mnnOpen As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuOpen As System.Windows.Forms.MenuItem
     Friend WithEvents mnuExit As System.Windows.Forms.MenuItem
     Friend WithEvents mnuView As System.Windows.Forms.MenuItem
     Friend WithEvents mnuShowBoundaries As System.Windows.Forms.MenuItem
     Friend WithEvents pnlMap As System.Windows.Forms.Panel
     Friend WithEvents tlbMain As System.Windows.Forms.ToolBar
-    Friend WithEvents btnSepDontTouch As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnSeparator1 As System.Windows.Forms.ToolBarButton
     Friend WithEvents btnDraw As System.Windows.Forms.ToolBarButton
     Friend WithEvents btnSelect As System.Windows.Forms.ToolBarButton
-    Friend WithEvents btnDIE As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnSeparator2 As System.Windows.Forms.ToolBarButton
     Friend WithEvents btnDelete As System.Windows.Forms.ToolBarButton
     Friend WithEvents btnMapLabel As System.Windows.Forms.ToolBarButton
     Friend WithEvents imlFeatureProperties As System.Windows.Forms.ImageList
@@ -78,7 +78,7 @@ Partial Public Class frmBuilder
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents btnSetMapProperties As System.Windows.Forms.Button
-    Friend WithEvents btnSeperererer As System.Windows.Forms.ToolBarButton
+    Friend WithEvents btnSeparator3 As System.Windows.Forms.ToolBarButton
     Friend WithEvents btnDistanceTool As System.Windows.Forms.ToolBarButton
     Friend WithEvents pnlSimpleInfoPanel As System.Windows.Forms.Panel
     Friend WithEvents lblInfoPanelText As System.Windows.Forms.Label
@@ -111,7 +111,7 @@ Partial Public Class frmBuilder
         Me.btnNewMap = New System.Windows.Forms.ToolBarButton
         Me.btnOpenMap = New System.Windows.Forms.ToolBarButton
         Me.btnSaveMap = New System.Windows.Forms.ToolBarButton
-        Me.btnSepDontTouch = New System.Windows.Forms.ToolBarButton
+        Me.btnSeparator1 = New System.Windows.Forms.ToolBarButton
         Me.btnDraw = New System.Windows.Forms.ToolBarButton
         Me.btnSelect = New System.Windows.Forms.ToolBarButton
         Me.btnMoveVertex = New System.Windows.Forms.ToolBarButton
@@ -119,7 +119,7 @@ Partial Public Class frmBuilder
         Me.btnCloseShape = New System.Windows.Forms.ToolBarButton
         Me.btnWiden = New System.Windows.Forms.ToolBarButton
         Me.btnUndoLine = New System.Windows.Forms.ToolBarButton
-        Me.btnDIE = New System.Windows.Forms.ToolBarButton
+        Me.btnSeparator2 = New System.Windows.Forms.ToolBarButton
         Me.btnDrawFeature = New System.Windows.Forms.ToolBarButton
         Me.btnBuilding = New System.Windows.Forms.ToolBarButton
         Me.btnRoad = New System.Windows.Forms.ToolBarButton
@@ -129,7 +129,7 @@ Partial Public Class frmBuilder
         Me.btnStandardBridge = New System.Windows.Forms.ToolBarButton
         Me.btnHeavyBridge = New System.Windows.Forms.ToolBarButton
         Me.btnMapLabel = New System.Windows.Forms.ToolBarButton
-        Me.btnSeperererer = New System.Windows.Forms.ToolBarButton
+        Me.btnSeparator3 = New System.Windows.Forms.ToolBarButton
         Me.btnDistanceTool = New System.Windows.Forms.ToolBarButton
         Me.imlToolBarIcons = New System.Windows.Forms.ImageList(Me.components)
         Me.imlFeatureProperties = New System.Windows.Forms.ImageList(Me.components)
@@ -137,7 +137,7 @@ Partial Public Class frmBuilder
         Me.mnuFile = New System.Windows.Forms.MenuItem
         Me.mnuNewMap = New System.Windows.Forms.MenuItem
         Me.mnuSave = New System.Windows.Forms.MenuItem
-        Me.mnnOpen = New System.Windows.Forms.MenuItem
+        Me.mnuOpen = New System.Windows.Forms.MenuItem
         Me.MenuItem2 = New System.Windows.Forms.MenuItem
         Me.mnuConvert = New System.Windows.Forms.MenuItem
         Me.mnuConvertType2 = New System.Windows.Forms.MenuItem
@@ -217,7 +217,7 @@ Partial Public Class frmBuilder
         'tlbMain
         '
         Me.tlbMain.Appearance = System.Windows.Forms.ToolBarAppearance.Flat
-        Me.tlbMain.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.btnNewMap, Me.btnOpenMap, Me.btnSaveMap, Me.btnSepDontTouch, Me.btnDraw, Me.btnSelect, Me.btnMoveVertex, Me.btnDelete, Me.btnCloseShape, Me.btnWiden, Me.btnUndoLine, Me.btnDIE, Me.btnDrawFeature, Me.btnBuilding, Me.btnRoad, Me.btnMajorRoad, Me.btnTemporaryBridge, Me.btnSmallBridge, Me.btnStandardBridge, Me.btnHeavyBridge, Me.btnMapLabel, Me.btnSeperererer, Me.btnDistanceTool})
+        Me.tlbMain.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.btnNewMap, Me.btnOpenMap, Me.btnSaveMap, Me.btnSeparator1, Me.btnDraw, Me.btnSelect, Me.btnMoveVertex, Me.btnDelete, Me.btnCloseShape, Me.btnWiden, Me.btnUndoLine, Me.btnSeparator2, Me.btnDrawFeature, Me.btnBuilding, Me.btnRoad, Me.btnMajorRoad, Me.btnTemporaryBridge, Me.btnSmallBridge, Me.btnStandardBridge, Me.btnHeavyBridge, Me.btnMapLabel, Me.btnSeparator3, Me.btnDistanceTool})
         Me.tlbMain.DropDownArrows = True
         Me.tlbMain.ImageList = Me.imlToolBarIcons
         Me.tlbMain.Location = New System.Drawing.Point(0, 0)
@@ -247,10 +247,10 @@ Partial Public Class frmBuilder
         Me.btnSaveMap.Tag = "btnsavemap"
         Me.btnSaveMap.Text = "Save"
         '
-        'btnSepDontTouch
+        'btnSeparator1
         '
-        Me.btnSepDontTouch.Name = "btnSepDontTouch"
-        Me.btnSepDontTouch.Style = System.Windows.Forms.ToolBarButtonStyle.Separator
+        Me.btnSeparator1.Name = "btnSeparator1"
+        Me.btnSeparator1.Style = System.Windows.Forms.ToolBarButtonStyle.Separator
         '
         'btnDraw
         '
@@ -304,10 +304,10 @@ Partial Public Class frmBuilder
         Me.btnUndoLine.Tag = "btnundo"
         Me.btnUndoLine.Text = "Undo"
         '
-        'btnDIE
+        'btnSeparator2
         '
-        Me.btnDIE.Name = "btnDIE"
-        Me.btnDIE.Style = System.Windows.Forms.ToolBarButtonStyle.Separator
+        Me.btnSeparator2.Name = "btnSeparator2"
+        Me.btnSeparator2.Style = System.Windows.Forms.ToolBarButtonStyle.Separator
         '
         'btnDrawFeature
         '
@@ -382,10 +382,10 @@ Partial Public Class frmBuilder
         Me.btnMapLabel.Tag = "btnmaplabel"
         Me.btnMapLabel.Text = "Label"
         '
-        'btnSeperererer
+        'btnSeparator3
         '
-        Me.btnSeperererer.Name = "btnSeperererer"
-        Me.btnSeperererer.Style = System.Windows.Forms.ToolBarButtonStyle.Separator
+        Me.btnSeparator3.Name = "btnSeparator3"
+        Me.btnSeparator3.Style = System.Windows.Forms.ToolBarButtonStyle.Separator
         '
         'btnDistanceTool
         '
@@ -432,7 +432,7 @@ Partial Public Class frmBuilder
         'mnuFile
         '
         Me.mnuFile.Index = 0
-        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuNewMap, Me.mnuSave, Me.mnnOpen, Me.MenuItem2, Me.mnuConvert, Me.MenuItem1, Me.mnuExportTextures, Me.MenuItem3, Me.mnuExit})
+        Me.mnuFile.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuNewMap, Me.mnuSave, Me.mnuOpen, Me.MenuItem2, Me.mnuConvert, Me.MenuItem1, Me.mnuExportTextures, Me.MenuItem3, Me.mnuExit})
         Me.mnuFile.Text = "&File"
         '
         'mnuNewMap
@@ -446,11 +446,11 @@ Partial Public Class frmBuilder
         Me.mnuSave.Shortcut = System.Windows.Forms.Shortcut.CtrlS
         Me.mnuSave.Text = "&Save"
         '
-        'mnnOpen
+        'mnuOpen
         '
-        Me.mnnOpen.Index = 2
-        Me.mnnOpen.Shortcut = System.Windows.Forms.Shortcut.CtrlO
-        Me.mnnOpen.Text = "&Open"
+        Me.mnuOpen.Index = 2
+        Me.mnuOpen.Shortcut = System.Windows.Forms.Shortcut.CtrlO
+        Me.mnuOpen.Text = "&Open"
         '
         'MenuItem2
         '

@@ -491,7 +491,7 @@ Public Class frmBuilder
         NewMap()
     End Sub
 
-    Private Sub mnnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnnOpen.Click
+    Private Sub mnuOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpen.Click
         LoadMap()
     End Sub
 
