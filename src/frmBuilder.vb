@@ -155,7 +155,6 @@ Public Class frmBuilder
             fmvMap.SelectedRoad = Nothing
             fmvMap.SelectedBridge = Nothing
             fmvMap.DeselectPath()
-            fmvMap.SelectedRoad = Nothing
             Select Case m_drawMode
                 Case DrawingMode.NoMode
                     tlbMain.Buttons(ToolbarButtons.btnDrawFeature).Enabled = False
@@ -295,7 +294,7 @@ Public Class frmBuilder
             Dim g2Path As New Drawing2D.GraphicsPath
             Dim pointFrom As PointF
             Dim pointTo As PointF
-            Dim pntArray As Array
+            Dim pntArray() As PointF
 
 
             ' Path points are in map coordinates. They are scaled by ZoomFactor to fit the
@@ -304,8 +303,8 @@ Public Class frmBuilder
             ' Each segment needs the point before it, so the loop starts at 1. A path with fewer
             ' than two points draws no lines, only its vertex squares.
             For i = 1 To pntArray.GetUpperBound(0)
-                pointFrom = CType(pntArray(i - 1), PointF)
-                pointTo = CType(pntArray(i), PointF)
+                pointFrom = pntArray(i - 1)
+                pointTo = pntArray(i)
 
 
                 pointFrom.X *= ZoomFactor
@@ -572,11 +571,11 @@ Public Class frmBuilder
         Try
             ' The map file is written before the picture. If the PNG save fails, the .fmp has
             ' already been saved.
-            fmvMap.FMPData.SaveMap((filename))
+            fmvMap.FMPData.SaveMap(filename)
             ' The PNG takes the same name as the map, with its extension replaced by .png, and is
             ' written in the same folder.
             filename = IO.Path.ChangeExtension(filename, ".png")
-            fmvMap.MapBitmap.Save((filename), Imaging.ImageFormat.Png)
+            fmvMap.MapBitmap.Save(filename, Imaging.ImageFormat.Png)
         Catch ex As Exception
             modUnexpectedExceptionHandler.HandleException(c_Module, ex)
         End Try
@@ -603,9 +602,6 @@ Public Class frmBuilder
             mnuShowGrid.Enabled = True
             mnuTopographic.Enabled = True
             tlbMain.Buttons(ToolbarButtons.btnDistance).Enabled = True
-            Dim t2fmpMap As Type2FlexMapData = TryCast(Me.fmpMap, Type2FlexMapData)
-
-
         End If
     End Sub
 
@@ -616,8 +612,6 @@ Public Class frmBuilder
         Dim fileName As String = openMapdialog.FileName
         If fileName <> "" Then
             Try
-                Me.fmvMap.FMPData = Nothing
-                Me.fmvMap.FMPData = New FlexMapData
                 Me.fmvMap.OpenMap(fileName)
 
                 fmpMap = Me.fmvMap.FMPData
@@ -749,8 +743,6 @@ Public Class frmBuilder
         If Not pathComplete Then
             DrawCurrentPath()
         End If
-
-        Dim mapbitmap As Bitmap = fmvMap.MapBitmap
 
         RefreshDisplayMap()
         DrawOverviewMap()
@@ -1167,7 +1159,7 @@ Public Class frmBuilder
         ' Every point of the old path except the last is copied back, which drops the most recent
         ' segment. For points A, B, C, D the path becomes A-B-C. A path of one point or none just
         ' ends the drawing.
-        tempPath = CType((currentPath.Clone), Drawing2D.GraphicsPath)
+        tempPath = CType(currentPath.Clone(), Drawing2D.GraphicsPath)
         pntPos = 0
 
         If Not Me.pathComplete Then
@@ -1308,11 +1300,9 @@ Public Class frmBuilder
     Private Sub SetMapscale()
 
         Dim unitname As String
-        ' The scale is held as Object, so its members are resolved at run time. Assigning it to
-        ' MapScale below converts it back to FMPScale at run time.
-        Dim o As Object = New FMPLib01.FMPScale
-        o.pixelcount = fmpMap.MapScale.PixelCount
-        o.milesperpixelcount = fmpMap.MapScale.MilesPerPixelCount
+        Dim curScale As New MapScale
+        curScale.PixelCount = fmpMap.MapScale.PixelCount
+        curScale.MilesPerPixelCount = fmpMap.MapScale.MilesPerPixelCount
         Try
             If fmpMap.unitName = "" Then
                 fmpMap.unitName = "mi."
@@ -1325,14 +1315,14 @@ Public Class frmBuilder
             unitname = "mi."
         End Try
 
-        Dim frmsc As New frmSetScale(o, fmpMap.Width, fmpMap.Height, unitname)
+        Dim frmsc As New frmSetScale(curScale, fmpMap.Width, fmpMap.Height, unitname)
 
         frmsc.ShowDialog()
 
         If frmsc.Cancelled = False Then
-            o.PixelCount = frmsc.PixelCount
-            o.MilesPerPixelCount = frmsc.MilesPerPixelCount
-            Me.fmvMap.FMPData.MapScale = o
+            curScale.PixelCount = frmsc.PixelCount
+            curScale.MilesPerPixelCount = frmsc.MilesPerPixelCount
+            Me.fmvMap.FMPData.MapScale = curScale
             Me.lblInfoPanelText.Text = "OK"
             fmvMap.RedrawMap()
 
@@ -1344,16 +1334,12 @@ Public Class frmBuilder
 #Region "Overview"
 
     Private Sub DrawOverviewMap()
-        Dim o As System.Drawing.Image.GetThumbnailImageAbort
-
         Dim bmp As Bitmap = fmvMap.MapBitmap
-
-        Dim mapProportion As Single = CSng(bmp.Width / bmp.Height)
 
         ' The thumbnail is the full size of the map. The Zoom layout then scales it to fit the
         ' overview box with its aspect ratio kept. The thumbnail it replaces is released.
         If Me.picOverviewMap.BackgroundImage IsNot Nothing Then Me.picOverviewMap.BackgroundImage.Dispose()
-        Me.picOverviewMap.BackgroundImage = bmp.GetThumbnailImage(bmp.Width, bmp.Height, o, Nothing)
+        Me.picOverviewMap.BackgroundImage = bmp.GetThumbnailImage(bmp.Width, bmp.Height, Nothing, Nothing)
         Me.picOverviewMap.BackgroundImageLayout = ImageLayout.Zoom
 
     End Sub
