@@ -157,7 +157,6 @@ Public Class FlexMapViewerFB
         Dim ptf As PointF
 
         Dim gp As New GraphicsPath
-        Dim fnt As Font
 
         ptf = New PointF(m_SelectedLabel.x, m_SelectedLabel.y)
 
@@ -246,10 +245,9 @@ Public Class FlexMapViewerFB
     End Sub
 
     ''' <summary>
-    ''' Shadows hides the base version, and RenderToDisplay calls this one. Structures are drawn
-    ''' only for Type2FlexMapData.
+    ''' Structures are drawn only for Type2FlexMapData.
     ''' </summary>
-    Private Shadows Sub DrawType2Structures(ByRef g As Graphics)
+    Private Sub DrawType2Structures(ByRef g As Graphics)
         'Draws the type 2 structures on the map
         'Types below 24 are steel blue, below 48 green, the rest light gray
         If Not TypeOf FMPData Is FMPLib01.Type2FlexMapData Then Exit Sub
@@ -258,9 +256,9 @@ Public Class FlexMapViewerFB
         Dim t2s As FMPLib01.Type2Structure
         For Each t2s In DirectCast(FMPData, FMPLib01.Type2FlexMapData).Structures
             Dim st As FMPLib01.Type2FlexMapData.Type2Structures_t2s = t2s.StructureType
-            If st < 24 Then
+            If st < FMPLib01.Type2FlexMapData.Type2Structures_t2s.FieldStructure Then
                 clr = Color.SteelBlue
-            ElseIf st < 48 Then
+            ElseIf st < FMPLib01.Type2FlexMapData.Type2Structures_t2s.Building Then
                 clr = Color.Green
             Else
                 clr = Color.LightGray
@@ -276,20 +274,9 @@ Public Class FlexMapViewerFB
     Dim oldMousePos As Point
     Public Sub picDisplay_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picDisplay.MouseMove
         'Allows for the map to be dragged
-        Dim dirX, dirY As Short
         Dim oldLocation As Point
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            dirX = 1
-            dirY = 1
-            If (e.X - oldMousePos.X) > 0 Then
-                dirX = -1
-            End If
-
-            If (e.Y - oldMousePos.Y) > 0 Then
-                dirY = -1
-            End If
-
             ' MousePosition is in screen coordinates, so moving the control during the drag does
             ' not disturb the next delta.
             picDisplay.Left += MousePosition.X - oldMousePos.X
@@ -309,13 +296,6 @@ Public Class FlexMapViewerFB
     End Sub
 
     Public Sub picDisplay_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picDisplay.MouseDown
-        Dim zf As Single
-        If ZoomFactor <> 1 Then
-            zf = ZoomFactor
-        Else
-            zf = 0
-        End If
-
         Dim loc As Point
         ' Converts control coordinates to map coordinates by removing the display offset. Vertex
         ' picking and listeners both get these values.
@@ -341,13 +321,6 @@ Public Class FlexMapViewerFB
     End Sub
 
     Public Sub picDisplay_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picDisplay.MouseUp
-        Dim zf As Single
-        If ZoomFactor <> 1 Then
-            zf = ZoomFactor
-        Else
-            zf = 0
-        End If
-
         Dim loc As Point
         ' Same offset conversion as mouse down, so click handlers get map coordinates.
         loc.X = e.X - OffSetX
@@ -396,7 +369,7 @@ Public Class FlexMapViewerFB
             Dim pathData As PathData
             pathData = SelectedPath.PathData
 
-            Dim ptArray As Array
+            Dim ptArray() As PointF
             ptArray = pathData.Points
             Dim ptIndex As Short
             ' Finds the first point whose coordinates equal the picked one. If none matches,
@@ -448,13 +421,13 @@ Public Class FlexMapViewerFB
             Dim pathData As PathData
             pathData = SelectedPath.PathData
 
-            Dim ptArray As Array
+            Dim ptArray() As PointF
             ptArray = pathData.Points
 
             ' Only the first point equal to the old coordinate is replaced, which is the same
             ' point the selection search matched.
             For ptIndex = ptArray.GetLowerBound(0) To ptArray.GetUpperBound(0)
-                If ptArray(ptIndex).x = oldVertexCoord.X And ptArray(ptIndex).y = oldVertexCoord.Y Then
+                If ptArray(ptIndex).X = oldVertexCoord.X And ptArray(ptIndex).Y = oldVertexCoord.Y Then
                     ptArray(ptIndex) = newVertexCoord
                     Exit For
                 End If
@@ -488,7 +461,7 @@ Public Class FlexMapViewerFB
             gp.AddLine(newVertexCoord, oldVertexNext)
             gp.AddLine(newVertexCoord, oldVertexPrevious)
 
-            Dim vertRange, vertRange2, vertRange3 As Integer
+            Dim vertRange2, vertRange3 As Integer
             vertRange2 = XYDistance(newVertexCoord.X, oldVertexCoord.X, newVertexCoord.Y, oldVertexCoord.Y)
             vertRange3 = XYDistance(newVertexCoord.X, oldVertexNext.X, newVertexCoord.Y, oldVertexNext.Y)
             If vertRange3 > vertRange2 Then vertRange2 = vertRange3
@@ -509,10 +482,7 @@ Public Class FlexMapViewerFB
             If useDisplayG Then
                 Dim gp2 As New Drawing2D.GraphicsPath
                 Dim gVertexEditing As Graphics
-                Dim Vertices() As PointF
 
-                Dim vertRange4 As Long
-                vertRange4 = vertRange2 * displayGZoomFactor
                 Dim r2 As Rectangle
                 ' The same square scaled for the secondary display. With zoom 2 the example
                 ' becomes 160,150 sized 120 by 120.
@@ -539,14 +509,9 @@ Public Class FlexMapViewerFB
             reg2.Dispose()
         ElseIf DistanceDrawOn Then
             If Not DistancePointSet Then Exit Sub
-            Dim gp As New Drawing2D.GraphicsPath
-            gp.AddLine(newVertexCoord, oldVertexNext)
-            gp.AddLine(newVertexCoord, oldVertexPrevious)
-
-            Dim distanceRange, vertRange3 As Integer
+            Dim distanceRange As Integer
 
             distanceRange = XYDistance(DistancePointStart.X, DistancePointEnd.X, DistancePointStart.Y, DistancePointEnd.Y)
-            vertRange3 = XYDistance(DistancePointStart.X, DistancePointEnd.X, DistancePointStart.Y, DistancePointEnd.Y)
 
             Dim recOffsets As Rectangle
             ' The redraw area is a square centred on the start point with a half-side equal to the
@@ -567,7 +532,6 @@ Public Class FlexMapViewerFB
                 gVertexEditing.Dispose()
             End If
 
-            gp.Dispose()
             reg2.Dispose()
         End If
 
@@ -603,7 +567,7 @@ Public Class FlexMapViewerFB
             Dim pathData As PathData
             pathData = SelectedPath.PathData
 
-            Dim ptArray As Array
+            Dim ptArray() As PointF
             ptArray = pathData.Points
             Dim ptIndex As Short
             For ptIndex = ptArray.GetLowerBound(0) To ptArray.GetUpperBound(0)
@@ -771,7 +735,6 @@ Public Class FlexMapViewerFB
             Else
                 DistancePointSet = False
                 DistancePointEnd = pt
-                Dim distance As Integer = XYDistance(DistancePointStart.X, DistancePointEnd.X, DistancePointStart.Y, DistancePointEnd.Y)
                 RaiseEvent DualPointDistanceDrawComplete(DistancePointStart, DistancePointEnd)
                 MyBase.tmrGeneral.Enabled = True
             End If
@@ -795,7 +758,6 @@ Public Class FlexMapViewerFB
                 useDisplayG = False
                 m_distancePointSet = False
                 DistancePointEnd = pt
-                Dim distance As Integer = XYDistance(m_distancePointStart.X, ptStated.X, m_distancePointStart.Y, ptStated.Y)
                 RaiseEvent DualPointDistanceDrawComplete(DistancePointStart, DistancePointEnd)
                 MyBase.tmrGeneral.Enabled = False
             End If
@@ -925,7 +887,7 @@ Public Class FlexMapViewerFB
         For featureIndex = FMPData.Features.Count - 1 To 0 Step -1
             feature = FMPData.Features.Item(featureIndex)
 
-            For pathIndex = 0 To feature.graphPaths.Count - 1 Step +1
+            For pathIndex = 0 To feature.graphPaths.Count - 1
 
                 Dim gpRegion As New Region
                 Dim gp As Drawing2D.GraphicsPath
