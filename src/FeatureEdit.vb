@@ -90,7 +90,7 @@ Partial Public Class FeatureEdit
                 Me.picTexture.Image = New Bitmap(img)
             End Using
             Dim feat As FMPLib01.Feature = CType(Me.lstFeatures.SelectedItem, FMPLib01.Feature)
-            feat.texture = CType(Me.picTexture.Image, Bitmap)
+            feat.texture = Me.picTexture.Image
             RaiseEvent TextureInvalidated()
         Catch
             ' Cancelling the dialog leaves FileName empty, so Image.FromFile throws; an empty name

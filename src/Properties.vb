@@ -120,7 +120,7 @@ Public Class Properties
     ''' </summary>
     Private Sub PopMoveClasses()
         For Each s As String In ptrFMP.MoveClassLookup
-            cmbMoveClass.Items.Add(s.ToString())
+            cmbMoveClass.Items.Add(s)
         Next
     End Sub
 #End Region
@@ -274,7 +274,7 @@ Public Class Properties
     ''' </summary>
     Private Sub UpdateTotalCosts()
         Try
-            Dim TotalMoveCost As Single = CSng(100)
+            Dim TotalMoveCost As Single = 100
             Dim pCost As Single = CSng(numMoveCost.Value * 0.01)
             Dim moveSelected As Integer = cmbMoveClass.SelectedIndex
             If moveSelected = -1 Then moveSelected = 0

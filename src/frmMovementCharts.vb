@@ -38,14 +38,12 @@ Public Class frmMovementCharts
     '''     fmp (FlexMapData) The FMP to get the movement cost values from.
     ''' ---------------------------------------------------------------------------------------
     Public Overloads Sub showDialog(ByRef fmp As FlexMapData)
-        Dim RC As DialogResult
-
         ptrFMP = fmp
         ' populate must run before ShowDialog because it creates every editable control.
         populate()
 
         ' The result is not used. Edits reach the map only through btnOK_Click.
-        RC = ShowDialog()
+        ShowDialog()
 
 
     End Sub

@@ -45,7 +45,7 @@ Public Class frmSetScale
         ' The pixel spinner's minimum of 10 rules out division by zero. The Decimal result is
         ' rounded into an Integer: 1000 px wide at 30 px per 1 unit is 33.33, shown as 33.
         width = (CDec(mapWidth) / numPixelCount.Value) * numMilesPerPixelCount.Value
-        height = (CDec(mapHeight) / numPixelCount.Value) * CDec(numMilesPerPixelCount.Value)
+        height = (CDec(mapHeight) / numPixelCount.Value) * numMilesPerPixelCount.Value
         lblMilesWide.Text = "This map is " & width & " " & _unitname & " wide."
         lblMilesHeight.Text = "This map has a height of " & height & " " & _unitname & "."
     End Sub
